@@ -1,0 +1,10 @@
+#!/usr/bin/env bash
+# Starts every local stand-in service of stubs/ in the background on 127.0.0.1 (see README.md).
+# Safe to run twice: a stub whose port is already taken is left as it is.
+cd "$(dirname "$0")"
+arrancar() { # arrancar PUERTO comando...
+  local p=$1; shift
+  (exec 3<>/dev/tcp/127.0.0.1/$p) 2>/dev/null && return 0
+  nohup "$@" > "/tmp/stub_$p.log" 2>&1 &
+}
+# one line per service: arrancar PORT python3 FILE.py PORT
