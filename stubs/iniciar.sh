@@ -8,3 +8,4 @@ arrancar() { # arrancar PUERTO comando...
   nohup "$@" > "/tmp/stub_$p.log" 2>&1 &
 }
 # one line per service: arrancar PORT python3 FILE.py PORT
+arrancar 8801 python3 cfdi_soap.py 8801
