@@ -9,3 +9,4 @@ arrancar() { # arrancar PUERTO comando...
 }
 # one line per service: arrancar PORT python3 FILE.py PORT
 arrancar 8801 python3 cfdi_soap.py 8801
+arrancar 8802 python3 fidelidad_soap.py 8802
