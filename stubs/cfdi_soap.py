@@ -65,6 +65,8 @@ def timbrar(xml, token, raiz, complemento):
            'UUID="%s" FechaTimbrado="%s" RfcProvCertif="SPR190613I52" SelloCFD="%s" '
            'NoCertificadoSAT="00001000000500000001" SelloSAT="%s" />' % (folio, fecha, sello.group(1), sat))
     pre = m.group(1) or ''
+    if m.group(0).endswith('/>'):  # empty root written as <x ... />
+        xml = xml[:m.start()] + m.group(0)[:-2].rstrip() + '></%s%s>' % (pre, raiz) + xml[m.end():]
     cierre_comp = '</%s%s>' % (pre, complemento)
     if cierre_comp in xml:
         return xml.replace(cierre_comp, tfd + cierre_comp, 1)

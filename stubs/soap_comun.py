@@ -20,8 +20,8 @@ def campos(el):
 
 def xml(valor, nombre):
     """Serializes a value as the element <nombre>; dict = complex type, list = array of (item, value)."""
-    if valor is None:
-        return '<%s xsi:nil="true" />' % nombre
+    if valor is None:  # left out, so the proxy keeps Nothing
+        return ''
     if isinstance(valor, dict):
         return '<%s>%s</%s>' % (nombre, ''.join(xml(v, k) for k, v in valor.items()), nombre)
     if isinstance(valor, list):
