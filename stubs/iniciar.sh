@@ -12,3 +12,4 @@ arrancar 8801 python3 cfdi_soap.py 8801
 arrancar 8802 python3 fidelidad_soap.py 8802
 arrancar 8803 python3 reportes_pz.py 8803
 arrancar 8888 python3 agente_local.py 8888
+arrancar 8850 python3 consulta_cfdi.py 8850
