@@ -6,7 +6,6 @@
  * request in the process. Every failure comes back as a returned string, never as an exception.
  */
 using System;
-using System.Configuration;
 using System.IO;
 using System.Net;
 using System.Net.Security;
@@ -24,7 +23,7 @@ namespace pelvotia
             // The values are joined as-is; the CDATA section lets the raw ampersands get through
             // LoadXml without escaping.
             string datos = "<![CDATA[?re=" + re + "&rr=" + rr + "&tt=" + tt + "&id=" + id + "]]>";
-            string url = ConfigurationManager.AppSettings["ConsultaCFDIService"] ?? "https://consultaqr.facturaelectronica.sat.gob.mx/ConsultaCFDIService.svc?wsdl";
+            string url = Properties.Settings.Default.ConsultaCFDIService;
             StringBuilder text = new StringBuilder();
             text.Append("<soapenv:Envelope xmlns:soapenv=\"http://schemas.xmlsoap.org/soap/envelope/\" xmlns:tem=\"http://tempuri.org/\">\r\n    <soapenv:Header/><soapenv:Body><tem:Consulta><tem:expresionImpresa>").Append(datos).Append("</tem:expresionImpresa></tem:Consulta></soapenv:Body></soapenv:Envelope>");
             string text2 = text.ToString();
