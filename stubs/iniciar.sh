@@ -6,6 +6,7 @@ arrancar() { # arrancar PUERTO comando...
   local p=$1; shift
   (exec 3<>/dev/tcp/127.0.0.1/$p) 2>/dev/null && return 0
   nohup "$@" > "/tmp/stub_$p.log" 2>&1 &
+  for _ in $(seq 50); do (exec 3<>/dev/tcp/127.0.0.1/$p) 2>/dev/null && return 0; sleep 0.1; done
 }
 # one line per service: arrancar PORT python3 FILE.py PORT
 arrancar 8801 python3 cfdi_soap.py 8801
