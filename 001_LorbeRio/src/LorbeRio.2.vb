@@ -441,7 +441,7 @@ Public Class ServicioPZWeb
             Dim responseFromServer As String
             Dim url As String
 
-            url = "https://sandbox.reportes.example/ajax/api_reportes_estadisticos/buscar_datos_conn_evo.php"
+            url = My.Settings.UrlReportesPZ
             responseFromServer = SendPostRequest(url, payload)
 
             ' Verificar si la respuesta no está vacía
