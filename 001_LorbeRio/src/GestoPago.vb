@@ -62,7 +62,7 @@ Public Class GestoPago
         AgregarParametro("idDistribuidor", mvIdDistribuidor)
     End Sub
     Private Sub IniciaCliente(ByVal stMetodo As String, Optional ByVal inLogo As Short = 0)
-        prURI = "https://" + mvServidor + "/BuyTime/"
+        prURI = My.Settings.GestoPagoProtocolo + "://" + mvServidor + "/BuyTime/"
         If inLogo = 0 Then
             prURI = prURI + "service/" + stMetodo + ".do?"
 

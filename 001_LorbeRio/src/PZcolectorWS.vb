@@ -250,7 +250,7 @@ Public Class PZcolectorWS
     ''' </summary>
     Public Function ActualizarProductos(IdDispositivo As String, clnProds As Object) As String
         Dim mens As String
-        mens = AgregarActualizarProductosBodyAsync(IdDispositivo, clnProds, False).ToString
+        mens = AgregarActualizarProductosBodyAsync(IdDispositivo, clnProds, False).Result
         ActualizarProductos = mens
     End Function
 
@@ -280,7 +280,7 @@ Public Class PZcolectorWS
 
     Public Function AgregarProductos(IdDispositivo As String, clnProds As Object) As String
         Dim mens As String
-        mens = AgregarActualizarProductosBodyAsync(IdDispositivo, clnProds, True).ToString
+        mens = AgregarActualizarProductosBodyAsync(IdDispositivo, clnProds, True).Result
         AgregarProductos = mens
     End Function
 
