@@ -14,3 +14,9 @@ arrancar 8802 python3 fidelidad_soap.py 8802
 arrancar 8803 python3 reportes_pz.py 8803
 arrancar 8888 python3 agente_local.py 8888
 arrancar 8850 python3 consulta_cfdi.py 8850
+arrancar 8810 python3 gestopago.py 8810
+arrancar 8811 python3 pzcolector.py 8811
+arrancar 8812 python3 zalbetix.py 8812
+arrancar 8813 python3 zalbetix_local.py 8813
+arrancar 8814 python3 wslove.py 8814
+arrancar 2121 python3 ftp_simple.py 2121
