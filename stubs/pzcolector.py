@@ -6,7 +6,7 @@
 #   obtener_productos ?dispositivo=                -> {"productos":[{id,identificador,clave,nombre,costo}]}
 #   sincronizar_productos dispositivo, productos=[{...}] adds (no id), updates (id) or deletes (eliminar)
 #   obtener_inventarios / obtener_pickings / obtener_rompefilas ?dispositivo=
-#        -> [{id,fecha,identificador,descripcion,conceptos:[{id,identificador,clave,nombre,costo,cantidad}]}]
+#        -> {"dispositivo":..,"conceptos":[{id,fecha,identificador,descripcion,conceptos:[{id,identificador,clave,nombre,costo,cantidad}]}]}
 # State in memory: two devices; the counts the handhelds would have captured are held per device and
 # their lines take the product's current data. A device whose subscription has expired cannot be activated.
 import datetime, json
@@ -119,7 +119,7 @@ class Manejador(Base):
             except (ValueError, KeyError, TypeError) as e:
                 return self.contestar(a_json({'error': 'productos invalidos: %s' % e}), 400)
         elif funcion in ('obtener_inventarios', 'obtener_pickings', 'obtener_rompefilas'):
-            r = documentos(disp, funcion[8:])
+            r = {'dispositivo': disp, 'conceptos': documentos(disp, funcion[8:])}
         else:
             return self.contestar(a_json({'error': 'Funcion desconocida'}), 404)
         self.contestar(a_json(r))

@@ -67,7 +67,9 @@ def api(f):
         if a == 'updatestatus':
             s['status'] = int(f.get('status') or 0)
             return 200, {'error': 0}
-        faltan = [f.get(k, '') for k in ('factura_pdf', 'factura_xml') if f.get(k, '') not in ARCHIVOS]
+        for k in ('factura_pdf', 'factura_xml'):  # the client strips Windows folders; drop any other path too
+            f[k] = f.get(k, '').replace('\\', '/').rsplit('/', 1)[-1]
+        faltan = [f[k] for k in ('factura_pdf', 'factura_xml') if f[k] not in ARCHIVOS]
         if faltan:
             return 409, {'error': 1, 'mensaje': 'Archivos no subidos: ' + ', '.join(faltan)}
         s.update({k: f.get(k, '') for k in ('cantidad', 'no_factura', 'factura_pdf', 'factura_xml')}, status=2)
