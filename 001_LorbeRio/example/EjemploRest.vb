@@ -36,7 +36,7 @@ Public Module EjemploRest
         g.Telefono = "5512345678" : g.IdServicio = "1" : g.IdProducto = "004" : g.Referencia = "" : g.MontoPago = "10.00"
         Ver("Abonar", g.Abonar() & " codigo " & g.Codigo & " autorizacion " & g.NumAutorizacion & " saldo " & g.Saldo)
         Ver("ConfirmaTransaccion", g.ConfirmaTransaccion() & " valid " & g.Valid & " id_tx " & g.ID_TX)
-        g.Telefono = "" : g.IdServicio = "10" : g.IdProducto = "101" : g.Referencia = "123456789012" : g.MontoPago = "4700"
+        g.Telefono = "" : g.IdServicio = "10" : g.IdProducto = "101" : g.Referencia = "123456789012" : g.MontoPago = "470"
         Ver("Abonar (luz)", g.Abonar() & " codigo " & g.Codigo & " comision " & g.ComisionCobrada & " saldo " & g.Saldo)
         Ver("LeerMensajes", g.LeerMensajes() & " " & g.Texto)
         Ver("GetLogotipo", g.GetLogotipo(1, Path.Combine(dir, "logo1.png")) & " " & New FileInfo(Path.Combine(dir, "logo1.png")).Length & " bytes")
@@ -70,15 +70,15 @@ Public Module EjemploRest
 
     Private Sub ZalbeTix(ByVal dir As String)
         Console.WriteLine("ZalbeTix")
-        Dim z As New ZalbeTix()
+        Dim z As New ZalbeTix(), n As String = Now.ToString("HHmmss")
         z.URL = "http://127.0.0.1:8812/pages"
-        z.AgregarCliente("GOMA800101AB1", "Maria Gomez & Hijos", "Maria", "", "maria@example.com", "", "5550001111", "Reforma", "10", "", "06600", "", "Centro", "CDMX", "CDMX", "MEX", "F", "G03", "612")
+        z.AgregarCliente("GOMA" & n & "AB1", "Maria Gomez & Hijos", "Maria", "", "maria@example.com", "", "5550001111", "Reforma", "10", "", "06600", "", "Centro", "CDMX", "CDMX", "MEX", "F", "G03", "612")
         Ver("AgregarCliente", z.Codigorespuesta)
-        z.ActualizarCliente("GOMA800101AB1")
+        z.ActualizarCliente("GOMA" & n & "AB1")
         Ver("ActualizarCliente", z.Codigorespuesta)
         Ver("LeerClientes", z.LeerClientes())
-        Ver("EnviarTicket", z.EnviarTicket(1002, 345.5, Now, "T1002X"))
-        Ver("EnviarRemis", z.EnviarRemis(77, "R", 99, Now, "R77X"))
+        Ver("EnviarTicket", z.EnviarTicket(1002, 345.5, Now, "T" & n))
+        Ver("EnviarRemis", z.EnviarRemis(77, "R", 99, Now, "R" & n))
         Ver("LeerSolicitudes", z.LeerSolicitudes())
         Ver("LeerSolicitudesDos", z.LeerSolicitudesDos())
         Ver("LeerSolicitudesRem", z.LeerSolicitudesRem())
@@ -99,10 +99,10 @@ Public Module EjemploRest
 
     Private Sub ZalbeTixLocal(ByVal dir As String)
         Console.WriteLine("ZalbeTixPZLocal")
-        Dim z As New ZalbeTixPZLocal()
+        Dim z As New ZalbeTixPZLocal(), n As String = Now.ToString("HHmmss")
         z.URL = "http://127.0.0.1:8813"
-        Ver("EnviarTicket", z.EnviarTicket("{""noTicket"":5001,""total"":120.5,""fecha"":""2024-05-02""}") & " " & z.Codigorespuesta)
-        Ver("EnviarTicket repetido", z.EnviarTicket("{""noTicket"":5001,""total"":120.5}") & " " & z.Codigorespuesta)
+        Ver("EnviarTicket", z.EnviarTicket("{""noTicket"":" & n & ",""total"":120.5,""fecha"":""2024-05-02""}") & " " & z.Codigorespuesta)
+        Ver("EnviarTicket repetido", z.EnviarTicket("{""noTicket"":" & n & ",""total"":120.5}") & " " & z.Codigorespuesta)
         Dim xml As String = Path.Combine(dir, "F5001.xml")
         File.WriteAllText(xml, "<cfdi:Comprobante xmlns:cfdi=""http://www.sat.gob.mx/cfd/4"" Total=""120.50""><cfdi:Complemento><tfd:TimbreFiscalDigital xmlns:tfd=""http://www.sat.gob.mx/TimbreFiscalDigital"" UUID=""" & Guid.NewGuid().ToString() & """/></cfdi:Complemento></cfdi:Comprobante>")
         Ver("SubirXml", z.SubirXml(xml))
