@@ -37,10 +37,16 @@ Module EjemploLorbeRio
     End Sub
 
     Private Sub Certificados()
+        Try : Certificados_() : Catch ex As Exception : Paso("CertificadosCSD", "error: " & ex.Message) : End Try
+    End Sub
+
+    Private Sub Certificados_()
         Dim c As New CertificadosCSD
         Paso("CertificadosCSD.AbrirCertificado", c.AbrirCertificado(Path.Combine(Datos, "prueba.cer")))
         Paso("CertificadosCSD.AbrirLlave", c.AbrirLlave(Path.Combine(Datos, "prueba.key"), "12345678a"))
-        Dim cadena As String = c.GeneraCadenaOriginal("<Comprobante Version=""4.0"" Total=""116.00"" Fecha=""2026-12-24T10:00:00""/>", Path.Combine(Datos, "cadena.xslt"))
+        Dim xml As String = Path.Combine(Path.GetTempPath(), "comprobante_ejemplo.xml")
+        File.WriteAllText(xml, "<Comprobante Version=""4.0"" Total=""116.00"" Fecha=""2026-12-24T10:00:00""/>")
+        Dim cadena As String = c.GeneraCadenaOriginal(xml, Path.Combine(Datos, "cadena.xslt"))
         Paso("CertificadosCSD.GeneraCadenaOriginal", cadena)
         Paso("CertificadosCSD.Sellar", c.Sellar(cadena, Path.Combine(Datos, "prueba.key"), "12345678a"))
     End Sub
