@@ -20,3 +20,4 @@ arrancar 8812 python3 zalbetix.py 8812
 arrancar 8813 python3 zalbetix_local.py 8813
 arrancar 8814 python3 wslove.py 8814
 arrancar 2121 python3 ftp_simple.py 2121
+arrancar 8860 python3 tiempo_aire.py 8860
