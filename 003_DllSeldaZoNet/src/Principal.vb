@@ -1,3 +1,4 @@
+Namespace Global.pelmeDex
 Module Principal
     Public Structure DatosGen
         Public ColorFondo As Integer
@@ -520,3 +521,4 @@ Module Principal
         Return blEsta
     End Function
 End Module
+End Namespace

@@ -1,6 +1,6 @@
 Public Class clsAuxProcesandoAlgo
     Private mvElTipo As Byte
-    Private mvForm As DllSeldaZoNet.frmProcesandoAlgo
+    Private mvForm As frmProcesandoAlgo
 
     ''' <summary>
     ''' Doubles single quotes so the value can sit inside a quoted SQL literal. Nothing is passed
@@ -97,8 +97,8 @@ Public Class clsAuxProcesandoAlgo
         End Set
     End Property
 
-    Public WriteOnly Property Formulario() As DllSeldaZoNet.frmProcesandoAlgo
-        Set(ByVal Value As DllSeldaZoNet.frmProcesandoAlgo)
+    Public WriteOnly Property Formulario() As frmProcesandoAlgo
+        Set(ByVal Value As frmProcesandoAlgo)
             Me.mvForm = Value
         End Set
     End Property
