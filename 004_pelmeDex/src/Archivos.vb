@@ -1,0 +1,2 @@
+Public Class Archivos
+End Class

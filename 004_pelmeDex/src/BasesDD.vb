@@ -1,0 +1,2 @@
+Public Class BasesDD
+End Class

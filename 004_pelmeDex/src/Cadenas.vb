@@ -1,0 +1,2 @@
+Public Class Cadenas
+End Class

@@ -1,0 +1,2 @@
+Public Class ComunDeControles
+End Class

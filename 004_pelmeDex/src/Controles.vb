@@ -1,0 +1,2 @@
+Public Class Controles
+End Class

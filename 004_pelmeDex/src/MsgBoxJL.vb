@@ -1,0 +1,2 @@
+Public Class MsgBoxJL
+End Class

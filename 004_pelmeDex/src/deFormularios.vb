@@ -1,0 +1,2 @@
+Public Class deFormularios
+End Class
