@@ -21,3 +21,4 @@ arrancar 8813 python3 zalbetix_local.py 8813
 arrancar 8814 python3 wslove.py 8814
 arrancar 2121 python3 ftp_simple.py 2121
 arrancar 8860 python3 tiempo_aire.py 8860
+arrancar 8861 python3 timbrado_dicom.py 8861
