@@ -31,5 +31,5 @@ GRANT ALL ON seldazo.* TO 'seldazo'@'127.0.0.1';
 GRANT ALL ON generalseldazo.* TO 'seldazo'@'localhost';
 GRANT ALL ON generalseldazo.* TO 'seldazo'@'127.0.0.1';
 SQL
-mariadb --protocol=socket -uroot seldazo < esquema.sql
+mariadb --protocol=socket -uroot --default-character-set=utf8mb4 seldazo < esquema.sql
 echo "MariaDB ready on 127.0.0.1:3306, database seldazo loaded"
