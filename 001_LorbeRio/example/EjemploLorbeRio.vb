@@ -52,9 +52,10 @@ Module EjemploLorbeRio
     End Sub
 
     Private Sub Respaldo()
-        ' Shows its outcome in message boxes only (none when the backup works).
+        ' Shows its outcome in message boxes only (none when the backup works). The local agent
+        ' dumps the database given here: the one of 003_DllSeldaZoNet/db/iniciar.sh.
         Dim pz As New ServicioPZWeb
-        pz.Respaldar("127.0.0.1", "root", "", 3306, "mysql", "token-ejemplo")
+        pz.Respaldar("127.0.0.1", "seldazo", "seldazo", 3306, "seldazo", "token-ejemplo")
         Paso("ServicioPZWeb.Respaldar", "hecho")
     End Sub
 
@@ -106,8 +107,12 @@ Module EjemploLorbeRio
         Dim ini As New DeINIs, archivo As String = Path.Combine(Path.GetTempPath(), "ejemplo_lorberio.ini")
         ini.EscribeIni("General", "Sucursal", "12", archivo)
         Paso("DeINIs.LeeIni", ini.LeeIni("General", "Sucursal", archivo))
-        Dim mac As New MacAddress
-        Paso("MacAddress", mac.Mac1 & " " & mac.Mac2)
+        Try ' reads the adapters through WMI, which Mono's System.Management does not implement
+            Dim mac As New MacAddress
+            Paso("MacAddress", mac.Mac1 & " " & mac.Mac2)
+        Catch ex As NotImplementedException
+            Paso("MacAddress", "WMI not available here: " & ex.Message)
+        End Try
         Dim cc As New ConversionCadenas
         Dim b64 As String = cc.StoBase64("Año 2026")
         Paso("ConversionCadenas", b64 & " -> " & cc.Base64toS(b64))
