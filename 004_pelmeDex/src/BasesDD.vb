@@ -57,7 +57,8 @@ Public Class BasesDD
         Try
             daAdap = New OdbcDataAdapter(Consulta(stBusqueda, stCampos), cnn)
             If dtSet Is Nothing Then dtSet = New DataSet
-            daAdap.Fill(dtSet)
+            ' The table takes the name of the fragment's first word, which grids use as DataMember.
+            daAdap.Fill(dtSet, Split(Trim(stBusqueda), " ")(0))
             Return True
         Catch ex As Exception
             Return False
@@ -73,12 +74,11 @@ Public Class BasesDD
     End Function
 
     ''' <summary>Runs a statement on a connection of its own, opened from Datos.</summary>
-    Public Function EjecutarSQL(ByVal Datos As BasesDD, ByVal stSQL As String) As Boolean
+    Public Function EjecutarSQL(ByVal Datos As BasesDD, ByVal stSQL As String, Optional ByVal blSinAvisar As Boolean = False) As Boolean
         Using cnn As New OdbcConnection(CadenaDeConexion(Datos))
             cnn.Open()
-            Call New OdbcCommand(stSQL, cnn).ExecuteNonQuery()
+            Return Ejecutar(cnn, stSQL, blSinAvisar)
         End Using
-        Return True
     End Function
 
     Private Function Escalar(ByVal cnn As OdbcConnection, ByVal stSQL As String) As Object
