@@ -172,7 +172,7 @@ INSERT INTO productos (Clave, Descrip, Linea, Marca, UnidadMedida, Existencia, C
  ('RES01', 'RES EN CANAL (muestra)', 1, 1, 1, 100, 80, 80, 0, 100, 'Costo', 1.25, 'X'),
  ('BIST01', 'BISTEC DE RES (muestra)', 1, 1, 1, 0, 0, 0, 0, 150, '', 0, ''),
  ('CAM01', 'CAMISA (muestra)', 2, 1, 2, 12, 100, 100, 16, 199, '', 0, '');
-INSERT INTO anexoproductos (Producto, v2eeColores, v2eeTallas, v2eeLotes) VALUES ('CAM01', 1, 2, 1);
+INSERT INTO anexoproductos (Producto, v2eeColores, v2eeTallas, v2eeLotes) VALUES ('CAM01', 1, 2, 0);
 INSERT INTO v2ee_colorytalla_lista (Tipo, Clave) VALUES (1, 'BASICOS'), (2, 'CHICA A GRANDE');
 INSERT INTO v2ee_referencias (Tipo, Referencia, MuestraColor) VALUES
  (1, 'ROJO', 255), (1, 'AZUL', 16711680), (2, 'CH', -9), (2, 'M', -9), (2, 'G', -9), (3, 'L-0001', -9);

@@ -5,7 +5,7 @@
 Public Class frmCrneCatProcesos
     Private Sub frmCrneCatProcesos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.BackColor = ColorTranslator.FromWin32(pblDG.ColorFondo)
-        CrearComun(txtProceso, "!", False, "", Nothing)
+        CrearComun(txtProceso, "!", True, "", Nothing)
         Call (New deFormularios).LeerCoordenadas(Me, pblDG.cArchivoCoordenadas, Nothing, True)
         Refrescar()
     End Sub
