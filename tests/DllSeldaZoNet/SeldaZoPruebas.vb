@@ -1,0 +1,100 @@
+Imports System.Data.Odbc
+Imports System.Windows.Forms
+
+' Mono's WinForms runs one X connection: test classes that open forms must not run side by side.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The jobs of 003_DllSeldaZoNet as the host calls them, against the local MariaDB
+' (003_DllSeldaZoNet/db/iniciar.sh). Screens open under Xvfb and a timer closes them again.
+Public Class SeldaZoPruebas
+    Const Conexion As String = "Driver={MariaDB Unicode};Server=127.0.0.1;Port=3306;Database=seldazo;Uid=seldazo;Pwd=seldazo;Option=3;"
+    Private ReadOnly Dll As New DllSeldaZoNet.DllSeldaZoNet
+    Private ReadOnly Unico As String = Guid.NewGuid().ToString("N").Substring(0, 10)
+
+    Public Sub New()
+        Dim ini As String = IO.Path.Combine(IO.Path.GetTempPath(), "seldazo_pruebas.ini")
+        Dll.ArchivoINI = ini
+        Dll.ArchivoCoordenadas = ini
+        Dll.ModulosDelUsuario = "SSSSSSSSSSSSSSSSSSSS"
+        Dll.Usuario = "PRUEBAS"
+        Dll.ColorFondo = &HF0F0F0
+        Dll.deBasesDDs(3306, "seldazo", "seldazo", "127.0.0.1", "seldazo")
+    End Sub
+
+    Private Function Valor(ByVal SQL As String) As Object
+        Using cnn As New OdbcConnection(Conexion)
+            cnn.Open()
+            Return New OdbcCommand(SQL, cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    <Theory>
+    <InlineData("Configurar", "frmConfiguracion")>
+    <InlineData("CatalogoProcesosCarne", "frmCrneCatProcesos")>
+    <InlineData("ConsultarProducto", "frmDelProducto")>
+    <InlineData("DshBrdProcesos", "frmCrneMenuFlat")>
+    <InlineData("Colores", "frmCatalogo")>
+    <InlineData("Tallas", "frmCatalogo")>
+    <InlineData("Lotes", "frmCatalogo")>
+    <InlineData("Series", "frmCatalogo")>
+    <InlineData("Pedimentos", "frmCatalogo")>
+    <InlineData("Ubicaciones", "frmUbicaciones")>
+    Public Sub PantallaAbre(ByVal Trabajo As String, ByVal Forma As String)
+        Dim vistas As New List(Of String)
+        ' Only the screens of DllSeldaZoNet: other test classes may have forms of their own open.
+        Dim Propias = Function() Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Assembly Is GetType(DllSeldaZoNet.DllSeldaZoNet).Assembly).Reverse().ToList()
+        Dim reloj As New Timer With {.Interval = 700}
+        AddHandler reloj.Tick, Sub()
+                                   For Each f As Form In Propias()
+                                       vistas.Add(f.GetType().Name)
+                                       f.Close()
+                                   Next
+                               End Sub
+        reloj.Start()
+        If Trabajo = "ConsultarProducto" Then Dll.ConsultarProducto("CAM01", 12) Else CallByName(Dll, Trabajo, CallType.Method)
+        Application.DoEvents()
+        reloj.Stop()
+        For Each f As Form In Propias() : vistas.Add(f.GetType().Name) : f.Close() : Next
+        Assert.Equal(Forma, Assert.Single(vistas.Distinct()))
+    End Sub
+
+    <Fact> Public Sub ExistenciaDeListaSeSuma()
+        Dim antes = Dll.ObtenerExistenciaEx(3, 0, 0, 0, 0, 0, 1, 1)
+        Dll.GrabarExistenciaDeLista(3, "L-" & Unico, 3, 1, 1, 2.5, "2027-01-31")
+        Assert.Equal(antes + 2.5, Dll.ObtenerExistenciaEx(3, 0, 0, 0, 0, 0, 1, 1))
+        Assert.Equal(2.5, CDbl(Valor("SELECT E.Existencia FROM v2ee_existenciaexterna E JOIN v2ee_referencias R ON E.IdRefLote = R.Id WHERE R.Referencia = 'L-" & Unico & "'")))
+    End Sub
+
+    <Fact> Public Sub ExistenciaExternaPorColorYTalla()
+        Dim ev As New DllSeldaZoNet.ExistenciasVariadas
+        Dim idPed = ev.GrabarReferencia(5, "P-" & Unico)
+        Assert.Equal(idPed, ev.GrabarReferencia(5, "P-" & Unico))
+        ' The stock of one combination in one location is replaced, not added to.
+        Dim cantidad = New Random().Next(1, 1000)
+        ev.GrabarExistenciaExterna(3, cantidad, "2027-12-31", 2, 5, 0, 0, 0, 2, 3, True)
+        Assert.Equal(cantidad, ev.ObtenerExistenciaEx(3, 2, 5, 0, 0, 0, 2, 3))
+        ev.GrabarExistenciaExterna(3, cantidad + 1, "2027-12-31", 2, 5, 0, 0, 0, 2, 3, True)
+        Assert.Equal(cantidad + 1, ev.ObtenerExistenciaEx(3, 2, 5, 0, 0, 0, 2, 3))
+    End Sub
+
+    <Fact> Public Sub ComoDePZHistorialPrecioYFolio()
+        Dim pz As New DllSeldaZoNet.ComoDePZ
+        Dim existencia = CDbl(Valor("SELECT Existencia FROM productos WHERE Clave = 'RES01'"))
+        Dim idHist = pz.GrabaHistAlmacen("PRUEBAS", "RES01", 3, 0, "PRUEBA " & Unico)
+        Assert.Equal(existencia + 3, CDbl(Valor("SELECT Existencia FROM productos WHERE Clave = 'RES01'")))
+        Assert.Equal(existencia + 3, CDbl(Valor("SELECT ExistenciaActual FROM historicoalmacen WHERE Id = " & idHist)))
+        Assert.Equal(0, pz.GrabaHistAlmacen("PRUEBAS", "NO-" & Unico, 3, 0, "PRUEBA"))
+        Assert.NotEqual(0, pz.GrabarCambioDePrecio("RES01", "PRUEBAS", 140, Unico, 3))
+        Assert.Equal(140.0, CDbl(Valor("SELECT PrecioNuevo FROM cambiosdeprecios WHERE Motivo = '" & Unico & "'")))
+        Dim folio = pz.Foliar("PRUEBAS" & Unico)
+        Assert.Equal(folio + 1, pz.Foliar("PRUEBAS" & Unico))
+        Assert.Equal(folio + 1, pz.UltimoFolio("PRUEBAS" & Unico))
+    End Sub
+
+    <Fact> Public Sub ImpuestosEnCascada()
+        Dim iva As Double, adicional As Double
+        Assert.Equal(125.28, New DllSeldaZoNet.ComoDePZ().AumentaImpuestos(100, 1, 0, iva, adicional, 16, 8), 6)
+        Assert.Equal(17.28, iva, 6)
+        Assert.Equal(8.0, adicional, 6)
+    End Sub
+End Class
