@@ -79,6 +79,12 @@ Public Module EjemploSeldaZo
         Pantalla("Series", Sub() dll.Series())
         Pantalla("Pedimentos", Sub() dll.Pedimentos())
         Pantalla("Ubicaciones", Sub() dll.Ubicaciones())
+        ' Quotation screens, which the host opens itself: the quotation file holds six lines of
+        ' totals, then key, quantity, a line the screen skips, and price for each item.
+        Pantalla("frmConfigCotiz", Sub() Call New DllSeldaZoNet.frmConfigCotiz().ShowDialog())
+        Dim cotizacion As String = IO.Path.Combine(IO.Path.GetTempPath(), "cotizacion_ejemplo.txt")
+        IO.File.WriteAllLines(cotizacion, {"398.00", "0.00", "398.00", "63.68", "0.00", "461.68", "CAM01", "2", "", "199"})
+        Pantalla("frmMostrarCampos", Sub() Call New DllSeldaZoNet.frmMostrarCampos With {.pbArchivo = cotizacion, .pbTelesforoCte = "5512345678"}.ShowDialog())
 
         ' Stock jobs of DllSeldaZoNet: product 3 (CAM01), warehouse 1, location 1.
         Paso("ObtenerExistenciaEx before", Function() dll.ObtenerExistenciaEx(3, 0, 0, 0, 0, 0, 1, 1))
