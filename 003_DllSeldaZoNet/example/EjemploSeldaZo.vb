@@ -73,6 +73,16 @@ Public Module EjemploSeldaZo
         Pantalla("CatalogoProcesosCarne", Sub() dll.CatalogoProcesosCarne())
         Pantalla("ConsultarProducto", Sub() dll.ConsultarProducto("CAM01", 24))
         Pantalla("DshBrdProcesos", Sub() dll.DshBrdProcesos())
+        ' The board's buttons call these procedures by name (DashBoard.BotonClick); each opens its
+        ' screen inside the board.
+        Pantalla("DshBrdProcesos menu", Sub()
+                                              Dim tablero As New DllSeldaZoNet.frmCrneMenuFlat
+                                              tablero.Show()
+                                              For Each procedimiento In {"EnviarProducto", "CatalogoProcesos"}
+                                                  CallByName(tablero, procedimiento, CallType.Method, procedimiento)
+                                                  Console.WriteLine("  {0} shows {1}", procedimiento, String.Join(", ", tablero.Controls.Find("pnlContenedor", True)(0).Controls.Cast(Of Control).Select(Function(c) c.GetType().Name)))
+                                              Next
+                                          End Sub)
         Pantalla("Colores", Sub() dll.Colores())
         Pantalla("Tallas", Sub() dll.Tallas())
         Pantalla("Lotes", Sub() dll.Lotes())
