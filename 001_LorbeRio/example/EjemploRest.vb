@@ -8,8 +8,6 @@ Public Module EjemploRest
     Private Const FTP As String = "ftp://127.0.0.1:2121"
 
     Sub Correr()
-        ' GestoPago leaves its responses open; Mono frees a connection only when its response is closed.
-        Net.ServicePointManager.DefaultConnectionLimit = 100
         Dim dir As String = Path.Combine(Path.GetTempPath(), "ejemplo_rest")
         Directory.CreateDirectory(dir)
         GestoPago(dir)

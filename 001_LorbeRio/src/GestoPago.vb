@@ -180,6 +180,9 @@ Public Class GestoPago
         ' Si se recibió la respuesta, lee los datos para generar los resultados
         '
         If LeerRespuesta Then
+            ' The response is closed once its body is read, also when reading fails, so that its
+            ' connection is freed for the next call.
+            Using resp
             ' blLeerXML False means the body is an image and is decoded into mvLogo; otherwise it
             ' is parsed as XML.
             Dim stream As IO.Stream = resp.GetResponseStream()
@@ -271,6 +274,7 @@ Public Class GestoPago
                 Loop
                 reader.Close()
             End If
+            End Using
         End If
     End Function
 #End Region

@@ -1,5 +1,4 @@
 Imports System.Configuration
-Imports System.Net
 Imports LorbeRio
 
 ' REST and FTP jobs of 001_LorbeRio. Needs stubs/iniciar.sh: gestopago.py 8810, pzcolector.py 8811,
@@ -10,8 +9,6 @@ Public Class RestPruebas
     Private ReadOnly Dir As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "rest_" & Unico)).FullName
 
     Shared Sub New()
-        ' GestoPago leaves its responses open; Mono frees a connection only when its response is closed.
-        ServicePointManager.DefaultConnectionLimit = 1000
         ' The stub speaks plain http; the setting is Friend, so it is set as the host's config would.
         Dim ajustes = GetType(GestoPago).Assembly.GetType("LorbeRio.My.MySettings").GetProperty("Default").GetValue(Nothing)
         CType(ajustes, ApplicationSettingsBase)("GestoPagoProtocolo") = "http"
