@@ -107,12 +107,8 @@ Module EjemploLorbeRio
         Dim ini As New DeINIs, archivo As String = Path.Combine(Path.GetTempPath(), "ejemplo_lorberio.ini")
         ini.EscribeIni("General", "Sucursal", "12", archivo)
         Paso("DeINIs.LeeIni", ini.LeeIni("General", "Sucursal", archivo))
-        Try ' reads the adapters through WMI, which Mono's System.Management does not implement
-            Dim mac As New MacAddress
-            Paso("MacAddress", mac.Mac1 & " " & mac.Mac2)
-        Catch ex As NotImplementedException
-            Paso("MacAddress", "WMI not available here: " & ex.Message)
-        End Try
+        Dim mac As New MacAddress
+        Paso("MacAddress", mac.Mac1 & " " & mac.Mac2)
         Dim cc As New ConversionCadenas
         Dim b64 As String = cc.StoBase64("Año 2026")
         Paso("ConversionCadenas", b64 & " -> " & cc.Base64toS(b64))
