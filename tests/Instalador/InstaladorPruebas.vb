@@ -23,4 +23,9 @@ Public Class InstaladorPruebas
         aux.Abrir("/bin/sh", "-c ""sleep 1; touch " & marca & """")
         Assert.True(aux.HayArchivo(marca))
     End Sub
+
+    ' GetOSArchitecture reads WMI; under Mono it needs the stand-in stubs/wmi (MONO_PATH=stubs/wmi).
+    <Fact> Public Sub ArquitecturaDelSistema()
+        Assert.Contains("bits", (New Instalador.Auxiliar()).GetOSArchitecture())
+    End Sub
 End Class
