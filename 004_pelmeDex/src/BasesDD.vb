@@ -46,7 +46,9 @@ Public Class BasesDD
                                   Optional ByVal stCampos As String = "*") As Boolean
         Try
             drRegis = New OdbcCommand(Consulta(stConsulta, stCampos), cnn).ExecuteReader()
-            Return drRegis.Read()
+            ' HasRows leaves the reader on row 1 for a single read, and the first Read of a loop
+            ' still returns row 1.
+            Return drRegis.HasRows
         Catch ex As Exception
             Return False
         End Try
@@ -112,14 +114,19 @@ Public Class BasesDD
 
     Public Function AgregarRegistro(ByVal cnn As OdbcConnection, ByVal stTabla As String,
                                     Optional ByVal blSinAvisar As Boolean = False) As Boolean
-        Return Ejecutar(cnn, "INSERT INTO " & stTabla & " (" & String.Join(", ", Campos.Select(Function(c) c.Key)) &
-                        ") VALUES (" & String.Join(", ", Campos.Select(Function(c) c.Value)) & ")", blSinAvisar)
+        Dim stSQL = "INSERT INTO " & stTabla & " (" & String.Join(", ", Campos.Select(Function(c) c.Key)) &
+                    ") VALUES (" & String.Join(", ", Campos.Select(Function(c) c.Value)) & ")"
+        ' The field list is emptied once a statement is built from it.
+        Campos.Clear()
+        Return Ejecutar(cnn, stSQL, blSinAvisar)
     End Function
 
     Public Function ActualizarRegistro(ByVal cnn As OdbcConnection, ByVal stTabla As String, ByVal stDonde As String,
                                        Optional ByVal blSinAvisar As Boolean = False) As Boolean
-        Return Ejecutar(cnn, "UPDATE " & stTabla & " SET " & String.Join(", ", Campos.Select(Function(c) c.Key & " = " & c.Value)) &
-                        " WHERE " & stDonde, blSinAvisar)
+        Dim stSQL = "UPDATE " & stTabla & " SET " & String.Join(", ", Campos.Select(Function(c) c.Key & " = " & c.Value)) &
+                    " WHERE " & stDonde
+        Campos.Clear()
+        Return Ejecutar(cnn, stSQL, blSinAvisar)
     End Function
 
     ''' <summary>A failed statement gives False, shown to the user unless blSinAvisar.</summary>

@@ -56,4 +56,33 @@ Public Class BasesDDPruebas
         Dim dr As OdbcDataReader = Nothing
         Assert.False(Bd.AbrirConsulta(dr, Cnn, "tabla_que_no_existe"))
     End Sub
+
+    ' A loop over AbrirConsulta sees every row; a single read straight after it gets the first.
+    <Fact> Public Sub ConsultaDaTodasLasFilas()
+        Dim dr As OdbcDataReader = Nothing
+        Dim total = Bd.LastRec(Cnn, "v2ee_referencias")
+        Assert.True(Bd.AbrirConsulta(dr, Cnn, "v2ee_referencias ORDER BY Id", "Id"))
+        Dim filas = 0
+        Do While dr.Read : filas += 1 : Loop
+        dr.Close()
+        Assert.Equal(total, filas)
+        Dim primera = CLng(New OdbcCommand("SELECT MIN(Id) FROM v2ee_referencias", Cnn).ExecuteScalar())
+        Assert.True(Bd.AbrirConsulta(dr, Cnn, "v2ee_referencias ORDER BY Id", "Id"))
+        Assert.Equal(primera, CLng(dr(0)))
+        dr.Close()
+    End Sub
+
+    ' The fields of one statement are not carried into the next one (GrabarCelda adds its fields
+    ' without AddNewEdit).
+    <Fact> Public Sub CamposNoPasanAlSiguienteRegistro()
+        Bd.AddNewEdit()
+        Bd.AgregaCampo("Tipo", "1")
+        Bd.AgregaCampo("Referencia", "R" & Unico, "'")
+        Assert.True(Bd.AgregarRegistro(Cnn, "v2ee_referencias"))
+        Bd.AgregaCampo("Partida", "1")
+        Bd.AgregaCampo("Producto", "M" & Unico, "'")
+        Bd.AgregaCampo("Cantidad", "2.5")
+        Assert.True(Bd.AgregarRegistro(Cnn, "v2ee_tmp_movimientos", True))
+        Assert.Equal(2.5, Bd.Sum(Cnn, "v2ee_tmp_movimientos WHERE Producto = 'M" & Unico & "'", "Cantidad"))
+    End Sub
 End Class
