@@ -149,7 +149,7 @@ INSERT INTO configura (Dato, Valor, Tipo, Descripcion) VALUES
  ('ColoresOtallas','0','B','Colores y tallas anteriores por migrar'), ('Colores','0','B','Colores anteriores'),
  ('Tallas','0','B','Tallas anteriores'), ('ExistenciaExterna','0','B','Existencia externa anterior'),
  ('TextoExisExt','Lotes','T','Nombre de la existencia externa'),
- ('Precios','5','N','Número de precios'), ('Servicios','0','B','Manejo de servicios'),
+ ('Precios','5','N','Número de precios'), ('Servicios','1','B','Manejo de servicios'),
  ('IVA','16','N','Tasa general de IVA'), ('VariosIVAs','0','B','IVA por producto'),
  ('ImpAdicional','0','B','Impuesto adicional'), ('VariosImpAd','0','B','Impuesto adicional por producto'),
  ('ImpAdGeneral','0','N','Tasa general de impuesto adicional'),
@@ -168,10 +168,11 @@ INSERT INTO lineas (Linea) VALUES ('CARNES'), ('ROPA');
 INSERT INTO marcas (Marca) VALUES ('PROPIA');
 INSERT INTO medidas (Medida) VALUES ('KG'), ('PZA');
 INSERT INTO productos (Clave, Descrip, Linea, Marca, UnidadMedida, Existencia, Costo, CostoProm, IVA,
-  Precio1, forCampo1, forFactor1, forOperador1) VALUES
- ('RES01', 'RES EN CANAL (muestra)', 1, 1, 1, 100, 80, 80, 0, 100, 'Costo', 1.25, 'X'),
- ('BIST01', 'BISTEC DE RES (muestra)', 1, 1, 1, 0, 0, 0, 0, 150, '', 0, ''),
- ('CAM01', 'CAMISA (muestra)', 2, 1, 2, 12, 100, 100, 16, 199, '', 0, '');
+  Precio1, forCampo1, forFactor1, forOperador1, Servicio) VALUES
+ ('RES01', 'RES EN CANAL (muestra)', 1, 1, 1, 100, 80, 80, 0, 100, 'Costo', 1.25, 'X', 0),
+ ('BIST01', 'BISTEC DE RES (muestra)', 1, 1, 1, 0, 0, 0, 0, 150, '', 0, '', 0),
+ ('CAM01', 'CAMISA (muestra)', 2, 1, 2, 12, 100, 100, 16, 199, '', 0, '', 0),
+ ('MANO01', 'MANO DE OBRA (muestra)', 1, 1, 1, 10, 30, 30, 0, 50, '', 0, '', 1);
 INSERT INTO anexoproductos (Producto, v2eeColores, v2eeTallas, v2eeLotes) VALUES ('CAM01', 1, 2, 0);
 INSERT INTO v2ee_colorytalla_lista (Tipo, Clave) VALUES (1, 'BASICOS'), (2, 'CHICA A GRANDE');
 INSERT INTO v2ee_referencias (Tipo, Referencia, MuestraColor) VALUES

@@ -5,7 +5,7 @@
 ' Run (from the repository root, as root):
 '   003_DllSeldaZoNet/db/iniciar.sh && stubs/kernel32/build.sh &&
 '   dotnet build 003_DllSeldaZoNet/example/EjemploSeldaZo.vbproj &&
-'   MONO_IOMAP=all LD_LIBRARY_PATH=$PWD/stubs/kernel32 xvfb-run -a mono 003_DllSeldaZoNet/example/bin/Debug/net48/EjemploSeldaZo.exe
+'   MONO_IOMAP=all LD_LIBRARY_PATH=$PWD/stubs/kernel32 xvfb-run -a bash -c '(openbox &) && mono 003_DllSeldaZoNet/example/bin/Debug/net48/EjemploSeldaZo.exe'
 Public Module EjemploSeldaZo
     Const Conexion As String = "Driver={MariaDB Unicode};Server=127.0.0.1;Port=3306;Database=seldazo;Uid=seldazo;Pwd=seldazo;Option=3;"
     Private ReadOnly Vistas As New List(Of String)
@@ -135,14 +135,15 @@ Public Module EjemploSeldaZo
                                                            pz.ActualizaPreciosXform("RES01")
                                                            Return Fila("SELECT Costo, forCampo1, forOperador1, forFactor1, Precio1 FROM productos WHERE Clave = 'RES01'")
                                                        End Function)
-        Paso("ComoDePZ.CosteaProm(RES01, 10 at 90)", Function()
+        ' MANO01 keeps 10 at 30; its average is recomputed, since it is a service and "Servicios" is on.
+        Paso("ComoDePZ.CosteaProm(MANO01, 10 at 40)", Function()
                                                           Using cnn As New Odbc.OdbcConnection(Conexion)
                                                               cnn.Open()
-                                                              Dim dr = New Odbc.OdbcCommand("SELECT * FROM productos WHERE Clave = 'RES01'", cnn).ExecuteReader()
+                                                              Dim dr = New Odbc.OdbcCommand("SELECT * FROM productos WHERE Clave = 'MANO01'", cnn).ExecuteReader()
                                                               dr.Read()
-                                                              pz.CosteaProm(dr, 10, 90)
+                                                              pz.CosteaProm(dr, 10, 40)
                                                           End Using
-                                                          Return Fila("SELECT CostoProm FROM productos WHERE Clave = 'RES01'")
+                                                          Return Fila("SELECT CostoProm FROM productos WHERE Clave = 'MANO01'")
                                                       End Function)
 
         ' V2ExistenciasExternas and Procesos, the host's other entry points.

@@ -276,7 +276,7 @@ Public Class ComoDePZ
 
 		If tablProd("Servicio") = 0 Then sbExisteAlm = False
 
-		If sbExisteAlm AndAlso CBool(Not CLng(LeeDato("Servicios", "configura"))) Then sbExisteAlm = False
+		If sbExisteAlm AndAlso CBool(Not CBool(LeeDato("Servicios", "configura"))) Then sbExisteAlm = False
 
 		If sbExisteAlm Then
 

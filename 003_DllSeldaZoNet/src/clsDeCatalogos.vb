@@ -63,10 +63,10 @@ Public Class clsDeCatalogos
         elForm.btnModificar1.Visible = False
         ' elCampo and mvTablaExistencias go into the SQL text as they are, so only fixed table and
         ' column names belong here. _Load passes IdRefLote, IdRefSerie or IdRefPedimento, and the
-        ' WHERE keeps only rows linked through that column.
+        ' join and the WHERE keep only rows linked through that column.
         If AbrirConsulta(rsConsulta, mvTablaExistencias & " AS ExE" & _
                 " RIGHT JOIN v2ee_referencias AS Ref" & _
-                " ON ExE.IdRefLote = Ref.Id WHERE " & elCampo & " <> 0" & _
+                " ON ExE." & elCampo & " = Ref.Id WHERE " & elCampo & " <> 0" & _
                 " ORDER BY Ref.Referencia", "ExE.Id, Ref.Referencia, ExE.Caducidad") = True Then
             elForm.btnBorrar1.Visible = True
             elForm.btnModificar1.Visible = True
