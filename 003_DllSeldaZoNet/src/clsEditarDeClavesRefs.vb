@@ -5,7 +5,8 @@ Imports System.Drawing
 ''' Drives a DataGridView that edits either list keys (EditandoQue = 1) or the colour or size
 ''' references linked to one list (2 or 3). Column 0 holds the Id, column 1 holds the text, and
 ''' column 2 shows the sample colour. Set EditandoQue and QueEs before editing, and also IdLista for
-''' modes 2 and 3.
+''' modes 2 and 3. Mode 4 edits the lots, serials or customs entries (QueEs 3 to 5) of the stock
+''' rows whose Id column 0 holds.
 ''' </summary>
 Public Class clsEditarDeClavesRefs
     ''' <summary>
@@ -112,6 +113,37 @@ Public Class clsEditarDeClavesRefs
                     mvIdLista.ToString & " AND IdReferencia = " & intId.ToString, True)
                 Editado = True
                 Exit Sub
+            End If
+        End If
+
+        If mvEditandoQue = 4 Then
+            ' The stock row loses its link; the reference itself stays in v2ee_referencias.
+            deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_existenciaexterna SET " & CampoDeExE() & " = 0 WHERE Id = " & intId.ToString, True)
+            Editado = True
+        End If
+    End Sub
+
+    Private Function CampoDeExE() As String
+        Dim stCampo As String = Nothing
+        Call (New ExistenciasVariadas).ElCampo(mvQueEs, stCampo)
+        Return stCampo
+    End Function
+    Private Sub ValidarDeExE( _
+                 ByVal e As DataGridViewCellValidatingEventArgs, _
+                 ByVal elDtG As DataGridView)
+        If e.ColumnIndex = 1 Then
+            Dim prRegistro As String = Microsoft.VisualBasic.Left(UCase(Trim(e.FormattedValue)), 30)
+            If prRegistro = Nothing Then
+                e.Cancel = True
+                Exit Sub
+            End If
+            ' The text is kept as a reference of kind QueEs; an existing stock row is linked to it,
+            ' a new row only adds the reference.
+            Dim intId As Integer = (New ExistenciasVariadas).GrabarReferencia(mvQueEs, prRegistro)
+            If byEstado = 2 Then
+                deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_existenciaexterna SET " & CampoDeExE() & " = " & intId.ToString & _
+                    " WHERE Id = " & elDtG(0, e.RowIndex).Value.ToString, True)
+                Editado = True
             End If
         End If
     End Sub
@@ -329,6 +361,9 @@ Public Class clsEditarDeClavesRefs
             End If
             If mvEditandoQue = 2 Or mvEditandoQue = 3 Then
                 Call ValidarDeColorTalla(e, elDtG)
+            End If
+            If mvEditandoQue = 4 Then
+                Call ValidarDeExE(e, elDtG)
             End If
         End If
     End Sub

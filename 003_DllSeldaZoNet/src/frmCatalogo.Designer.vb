@@ -64,6 +64,7 @@ Partial Class frmCatalogo
         Me.dtgListaClaves.Name = "dtgListaClaves"
         Me.dtgListaClaves.Size = New System.Drawing.Size(370, 400)
         Me.dtgListaClaves.AllowUserToAddRows = False
+        Me.dtgListaClaves.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.dtgListaClaves.RowHeadersVisible = False
         Me.Controls.Add(Me.dtgListaClaves)
         '
@@ -120,6 +121,7 @@ Partial Class frmCatalogo
         Me.dtgSusReferenciasColors.Name = "dtgSusReferenciasColors"
         Me.dtgSusReferenciasColors.Size = New System.Drawing.Size(380, 400)
         Me.dtgSusReferenciasColors.AllowUserToAddRows = False
+        Me.dtgSusReferenciasColors.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.dtgSusReferenciasColors.RowHeadersVisible = False
         Me.pnlColores.Controls.Add(Me.dtgSusReferenciasColors)
         '
@@ -136,6 +138,7 @@ Partial Class frmCatalogo
         Me.dtgSusReferenciasTallas.Name = "dtgSusReferenciasTallas"
         Me.dtgSusReferenciasTallas.Size = New System.Drawing.Size(380, 290)
         Me.dtgSusReferenciasTallas.AllowUserToAddRows = False
+        Me.dtgSusReferenciasTallas.EditMode = System.Windows.Forms.DataGridViewEditMode.EditProgrammatically
         Me.dtgSusReferenciasTallas.RowHeadersVisible = False
         Me.pnlTallas.Controls.Add(Me.dtgSusReferenciasTallas)
         '

@@ -13,7 +13,7 @@ Public Class frmCatalogo
         laClase.elForm = Me
         laClase._Load()
         edLista.QueEs = mvQueEs
-        edLista.EditandoQue = 1
+        edLista.EditandoQue = IIf(mvQueEs <= 2, 1, 4)
         edRefs.QueEs = mvQueEs
         edRefs.EditandoQue = IIf(mvQueEs = 1, 2, 3)
     End Sub

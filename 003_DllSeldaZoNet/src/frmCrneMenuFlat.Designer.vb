@@ -45,7 +45,7 @@ Partial Class frmCrneMenuFlat
         Me.pnlPrincipal.Controls.Add(Me.pnlLogo)
         Me.pnlPrincipal.Dock = System.Windows.Forms.DockStyle.Left
         Me.pnlPrincipal.Name = "pnlPrincipal"
-        Me.pnlPrincipal.Size = New System.Drawing.Size(220, 600)
+        Me.pnlPrincipal.Size = New System.Drawing.Size(220, 794)
         '
         'pnlLogo
         '
@@ -65,7 +65,7 @@ Partial Class frmCrneMenuFlat
         '
         'frmCrneMenuFlat
         '
-        Me.ClientSize = New System.Drawing.Size(1000, 600)
+        Me.ClientSize = New System.Drawing.Size(1424, 794)
         Me.Controls.Add(Me.panelCompleto)
         Me.Name = "frmCrneMenuFlat"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

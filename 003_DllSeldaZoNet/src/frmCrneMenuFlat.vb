@@ -2,6 +2,7 @@
 ''' Board of the meat processes: a DashBoard menu on the left whose buttons open, inside the
 ''' board's panel, the screen that sends a product to a process (frmCrneEnviarProducto) and the
 ''' catalogue of processes (frmCrneCatProcesos). The menu calls the public Subs below by name.
+''' The board is sized so that its panel holds frmCrneEnviarProducto (1204 x 794) whole.
 ''' </summary>
 Public Class frmCrneMenuFlat
     Private elMenu As New DashBoard

@@ -97,4 +97,51 @@ Public Class SeldaZoPruebas
         Assert.Equal(17.28, iva, 6)
         Assert.Equal(8.0, adicional, 6)
     End Sub
+
+    ' The average cost of a product with stock, as CosteaProm computes it when "Servicios" is on.
+    <Fact> Public Sub CosteaPromPromedia()
+        Dim clave = "PC" & Unico
+        Valor("INSERT INTO productos (Clave, Servicio, Existencia, CostoProm) VALUES ('" & clave & "', 1, 10, 30)")
+        Using cnn As New OdbcConnection(Conexion)
+            cnn.Open()
+            Dim dr = New OdbcCommand("SELECT * FROM productos WHERE Clave = '" & clave & "'", cnn).ExecuteReader()
+            dr.Read()
+            Call New DllSeldaZoNet.ComoDePZ().CosteaProm(dr, 10, 40)
+        End Using
+        Assert.Equal(35.0, CDbl(Valor("SELECT CostoProm FROM productos WHERE Clave = '" & clave & "'")))
+    End Sub
+
+    Private Function Control(Of T As Control)(ByVal frm As Form, ByVal Nombre As String) As T
+        Return CType(frm.Controls.Find(Nombre, True)(0), T)
+    End Function
+
+    ' The series catalogue lists the stock rows linked through IdRefSerie.
+    <Fact> Public Sub CatalogoDeSeries()
+        Dll.GrabarExistenciaDeLista(4, "S-" & Unico, 3, 1, 1, 1, "")
+        Using frm As New DllSeldaZoNet.frmCatalogo With {.mvQueEs = 4}
+            frm.Show()
+            Dim claves = Control(Of DataGridView)(frm, "dtgListaClaves").Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value))
+            Assert.Contains("S-" & Unico, claves)
+        End Using
+    End Sub
+
+    ' A colour list is added and deleted through the catalogue's buttons, as a user presses them.
+    <Fact> Public Sub CatalogoAgregaYBorraConSusBotones()
+        Dim clave = "L" & Unico.ToUpper()
+        Dim cuantas = Function() CInt(Valor("SELECT COUNT(*) FROM v2ee_colorytalla_lista WHERE Tipo = 1 AND Clave = '" & clave & "'"))
+        Using frm As New DllSeldaZoNet.frmCatalogo With {.mvQueEs = 1}
+            frm.Show()
+            Application.DoEvents()
+            Dim reja = Control(Of DataGridView)(frm, "dtgListaClaves")
+            Control(Of Button)(frm, "btnAgregar1").PerformClick()
+            Application.DoEvents()
+            reja.EditingControl.Text = clave
+            reja.EndEdit()
+            Assert.Equal(1, cuantas())
+            reja.CurrentCell = reja.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = clave).Cells(1)
+            Control(Of Button)(frm, "btnBorrar1").PerformClick()
+            Application.DoEvents()
+            Assert.Equal(0, cuantas())
+        End Using
+    End Sub
 End Class
