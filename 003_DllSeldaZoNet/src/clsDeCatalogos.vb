@@ -53,7 +53,7 @@ Public Class clsDeCatalogos
             Loop
         End If
     End Sub
-    Private Sub AbrirConsultaDeExE(elCampo As String)
+    Friend Sub AbrirConsultaDeExE(elCampo As String)
         Dim vtDato As String
         Dim rsConsulta As Odbc.OdbcDataReader = Nothing
         Dim inFila As Short

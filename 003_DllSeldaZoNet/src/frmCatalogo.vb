@@ -95,10 +95,14 @@ Public Class frmCatalogo
     Private Sub Refrescar(elDtG As DataGridView)
         If Not Editor(elDtG).Editado Then Exit Sub
         Editor(elDtG).Editado = False
-        If elDtG Is dtgListaClaves Then
+        If elDtG IsNot dtgListaClaves Then
+            laClase.ConsultaSusReferencias(elDtG)
+        ElseIf mvQueEs <= 2 Then
             laClase.AbrirConsultaDeLista()
         Else
-            laClase.ConsultaSusReferencias(elDtG)
+            Dim elCampo As String = Nothing
+            Call (New ExistenciasVariadas).ElCampo(mvQueEs, elCampo)
+            laClase.AbrirConsultaDeExE(elCampo)
         End If
     End Sub
 End Class
