@@ -493,7 +493,6 @@ Public Class frmCrneEnviarProducto
             Dim inProductoResultante As Integer
             inProductoResultante = txtProducto.Tag
             Dim inProductoBusq As Integer
-            inProductoBusq = inProductoResultante
             Dim inAlmacen As Integer
             Dim bBien As Boolean = False
             Dim iRow As Short
@@ -506,6 +505,7 @@ Public Class frmCrneEnviarProducto
                     inProductoResultante = dtR(0)
                 End If
             End If
+            inProductoBusq = inProductoResultante
 
             If cmbAlmacenesDestino.Text = ALMACENPRINCIPAL Then
                 inAlmacen = 0
@@ -567,8 +567,7 @@ Public Class frmCrneEnviarProducto
                                     .AgregarRegistro(pblDG.cnnBdD, "ma_kardex", True)
                                 End If
                                 ' Finds the originating send through the link written by
-                                ' GuardarEnProceso. The resulting product found here carries into
-                                ' the following rows.
+                                ' GuardarEnProceso, with the product it results in.
                                 If AbrirConsulta(dtTrabajo, "crne_kardex WHERE IdRelacionado = " & inKardex.ToString & " LIMIT 1", "Salida, IdProductoResultante") Then
                                     inProductoBusq = dtTrabajo(1)
                                     dbSalidaOriginal = dtTrabajo(0)

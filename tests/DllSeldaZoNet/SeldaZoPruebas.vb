@@ -144,4 +144,46 @@ Public Class SeldaZoPruebas
             Assert.Equal(0, cuantas())
         End Using
     End Sub
+
+    ' A send to a process that yields another product, finished through the screen: the result
+    ' enters the resulting product's stock, not the sent one's.
+    <Fact> Public Sub EnviarAProcesoYFinalizar()
+        Dim enviado = "PO" & Unico, resultante = "PE" & Unico
+        Valor("INSERT INTO productos (Clave, Existencia) VALUES ('" & enviado & "', 55), ('" & resultante & "', 10)")
+        Valor("INSERT INTO crne_procesos (Proceso) VALUES ('F" & Unico & "')")
+        Valor("INSERT INTO crne_procesosxproducto (IdProducto, IdProceso, IdProductoResultante) SELECT P.Id, C.Id, R.Id FROM productos P, productos R, crne_procesos C WHERE P.Clave = '" & enviado & "' AND R.Clave = '" & resultante & "' AND C.Proceso = 'F" & Unico & "'")
+        Dim existencia = Function(clave As String) CDbl(Valor("SELECT Existencia FROM productos WHERE Clave = '" & clave & "'"))
+        Dim pulsa = Sub(reja As DataGridView, columna As String) GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(reja, {New DataGridViewCellEventArgs(reja.Columns(columna).Index, 0)})
+        ' Answers "Sí" to the confirmation that Grabar asks for.
+        Dim reloj As New Timer With {.Interval = 300}
+        AddHandler reloj.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Text = "Grabar de procesos").ToList()
+                                       For Each b In f.Controls.OfType(Of FlowLayoutPanel).SelectMany(Function(x) x.Controls.OfType(Of Button)).Where(Function(x) x.Text = "&Sí")
+                                           b.PerformClick()
+                                       Next
+                                   Next
+                               End Sub
+        Using frm As New DllSeldaZoNet.frmCrneEnviarProducto
+            frm.Show()
+            Application.DoEvents()
+            Control(Of TextBox)(frm, "txtProducto").Text = enviado
+            Control(Of Button)(frm, "btnAceptar").PerformClick()
+            Dim procesos = Control(Of DataGridView)(frm, "dtgProcesos")
+            pulsa(procesos, "colBoton")
+            Control(Of TextBox)(frm, "txtCantidad").Text = "3"
+            Control(Of Button)(frm, "btnEnviar").PerformClick()
+            Assert.Equal(52.0, existencia(enviado))
+            pulsa(procesos, "colBoton2")
+            Dim delProd = Control(Of DataGridView)(frm, "dtgDelProd")
+            delProd.CurrentCell = delProd.Item(2, 0)
+            delProd.BeginEdit(True)
+            delProd.EditingControl.Text = "2"
+            delProd.EndEdit()
+            reloj.Start()
+            Control(Of Button)(frm, "btnGrabar").PerformClick()
+            reloj.Stop()
+        End Using
+        Assert.Equal(12.0, existencia(resultante))
+        Assert.Equal(52.0, existencia(enviado))
+    End Sub
 End Class
