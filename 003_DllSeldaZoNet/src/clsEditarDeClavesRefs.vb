@@ -123,7 +123,7 @@ Public Class clsEditarDeClavesRefs
         End If
     End Sub
 
-    Private Function CampoDeExE() As String
+    Friend Function CampoDeExE() As String
         Dim stCampo As String = Nothing
         Call (New ExistenciasVariadas).ElCampo(mvQueEs, stCampo)
         Return stCampo

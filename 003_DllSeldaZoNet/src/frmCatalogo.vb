@@ -100,9 +100,7 @@ Public Class frmCatalogo
         ElseIf mvQueEs <= 2 Then
             laClase.AbrirConsultaDeLista()
         Else
-            Dim elCampo As String = Nothing
-            Call (New ExistenciasVariadas).ElCampo(mvQueEs, elCampo)
-            laClase.AbrirConsultaDeExE(elCampo)
+            laClase.AbrirConsultaDeExE(edLista.CampoDeExE())
         End If
     End Sub
 End Class
