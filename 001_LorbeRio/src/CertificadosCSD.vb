@@ -263,10 +263,9 @@ Public Class CertificadosCSD
             Dim objKeyUsage As New X509KeyUsageExtension
 
             For Each extension0 As X509Extension In mvObjCert.Extensions
-                ' Matches the extension by its friendly name, which is localized, hence the
-                ' English and Spanish spellings; under other display languages UsoClave stays
-                ' zero.
-                If extension0.Oid.FriendlyName = "Key Usage" Or extension0.Oid.FriendlyName = "Uso de la clave" Then
+                ' Matches the key-usage extension by its type, which does not depend on the
+                ' display language.
+                If TypeOf extension0 Is X509KeyUsageExtension Then
                     Dim objKeyUsage0 As X509KeyUsageExtension = CType(extension0, X509KeyUsageExtension)
                     ' CInt gives the combined integer value of the flags; EsFiel is True only when
                     ' that total is exactly 216, so any extra or missing flag makes it False.
