@@ -61,9 +61,8 @@ Public Class DeINIs
         LeeIni = stBuffer
     End Function
     ''' <summary>
-    ''' Reads the key and, while it reads back empty, writes stDefault and reads again. The loop
-    ''' ends only once a non-empty value is read, so stDefault must be non-empty and the file must
-    ''' be writable.
+    ''' Reads the key and, if it reads back empty, writes stDefault and reads it once more. The
+    ''' result can still be empty when stDefault is empty or the file cannot be written.
     ''' </summary>
     Public Function LeerInicialesDelIni(stSeccion As String, stDato As String, ByVal stDefault As String, stArchivoIni As String) As String
         Dim stRes As String
@@ -71,6 +70,8 @@ Public Class DeINIs
             stRes = LeeIni(stSeccion, stDato, stArchivoIni)
             If stRes <> Space(0) Then Exit Do
             EscribeIni(stSeccion, stDato, stDefault, stArchivoIni)
+            stRes = LeeIni(stSeccion, stDato, stArchivoIni)
+            Exit Do
         Loop
         LeerInicialesDelIni = stRes
 
