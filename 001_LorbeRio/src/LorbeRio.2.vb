@@ -251,7 +251,8 @@ Public Class SoluWeb
 
     Public ReadOnly Property Version As String
         Get
-            Version = ExtraerDato(mvXML, "Version")
+            Dim inFinDeclaracion As Integer = InStr(1, mvXML, "?>")
+            Version = ExtraerDato(Mid(mvXML, inFinDeclaracion + 1), "Version")
         End Get
     End Property
 
