@@ -31,8 +31,10 @@ Public Class MacAddress
                 End If
                 Cont += 1
             End If
-
+            objMOAC.Dispose()
         Next
+        colMO.Dispose()
+        objMC.Dispose()
 
     End Sub
 
