@@ -25,11 +25,12 @@ Public Class MacAddress
     ''' constructor, so the values are not refreshed later.
     ''' </summary>
     Private Sub LeerMac()
-        Dim mc As New ManagementClass("Win32_NetworkAdapterConfiguration")
-        Dim moc As ManagementObjectCollection = mc.GetInstances()
+        Using mc As New ManagementClass("Win32_NetworkAdapterConfiguration")
+        Using moc As ManagementObjectCollection = mc.GetInstances()
         Dim adaptador As ManagementBaseObject
         Cont = 0
         For Each adaptador In moc
+            Using adaptador
             If CBool(adaptador.Item("IPenabled")) = True Then
                 'Se obtiene información del mac.
                 If Cont = 0 Then
@@ -39,7 +40,10 @@ Public Class MacAddress
                 End If
                 Cont += 1
             End If
+            End Using
         Next
+        End Using
+        End Using
     End Sub
 
     Public Sub New()

@@ -41,7 +41,7 @@ namespace System.Management
         }
     }
 
-    public class ManagementBaseObject
+    public class ManagementBaseObject : IDisposable
     {
         readonly PropertyDataCollection propiedades = new PropertyDataCollection();
 
@@ -52,6 +52,8 @@ namespace System.Management
         }
 
         public PropertyDataCollection Properties { get { return propiedades; } }
+
+        public void Dispose() { }
 
         public object this[string propertyName]
         {
@@ -67,7 +69,6 @@ namespace System.Management
     public class ManagementObject : ManagementBaseObject
     {
         internal ManagementObject(params object[] nombresYValores) : base(nombresYValores) { }
-        public void Dispose() { }
     }
 
     public class ManagementClass : ManagementObject
@@ -99,11 +100,13 @@ namespace System.Management
         }
     }
 
-    public class ManagementObjectCollection
+    public class ManagementObjectCollection : IDisposable
     {
         internal readonly List<ManagementBaseObject> Lista = new List<ManagementBaseObject>();
 
         public ManagementObjectEnumerator GetEnumerator() { return new ManagementObjectEnumerator(Lista); }
+
+        public void Dispose() { }
 
         public class ManagementObjectEnumerator : IDisposable
         {
