@@ -369,9 +369,8 @@ Public Class MiveVio
         Dim NoProductos As Short
         Dim sI As String
 
-        ' Res is created before the call so the Catch can read it. If the service call itself
-        ' throws, MensajeError takes the empty response's ErrorMessage and the exception text is
-        ' lost.
+        ' Res is created before the call so it is never Nothing. If the service call itself
+        ' throws, MensajeError takes the exception text.
         Res = New GetPromocionesResponse
         Req = New GetPromocionesRequest
         Req.CodigoCadena = Cadena
@@ -403,7 +402,7 @@ Public Class MiveVio
             Next
         Catch ex As Exception
             mvHuboError = True
-            mvMensajeError = Res.ErrorMessage
+            mvMensajeError = ex.Message
         End Try
 
         GetPromocionesEspeciales = Not mvHuboError
@@ -567,9 +566,9 @@ Public Class MiveVio
         Req.Rfc = IIf(RFC = Nothing, Space(1), RFC)
 
         Estado_Civil = Microsoft.VisualBasic.Left(EstadoCivil, 1).ToUpper
-        ' InStr returns 1 when the searched string is empty, so an empty EstadoCivil passes this
-        ' check and is sent as "". Sexo below is checked the same way.
-        If InStr(1, "CSVD", Estado_Civil, CompareMethod.Text) = 0 Then
+        ' InStr returns 1 when the searched string is empty, so an empty EstadoCivil is rejected
+        ' separately. Sexo below is checked the same way.
+        If Estado_Civil.Length = 0 OrElse InStr(1, "CSVD", Estado_Civil, CompareMethod.Text) = 0 Then
             mvHuboError = True
             mvMensajeError = "Estado civil incorrecto"
         End If
@@ -594,7 +593,7 @@ Public Class MiveVio
 
             'Verifica que el sexo sólo sea M o F
             Estado_Civil = Microsoft.VisualBasic.Left(Sexo, 1).ToUpper
-            If InStr(1, "MF", Estado_Civil, CompareMethod.Text) = 0 Then
+            If Estado_Civil.Length = 0 OrElse InStr(1, "MF", Estado_Civil, CompareMethod.Text) = 0 Then
                 mvHuboError = True
                 mvMensajeError = "Campo para género incorrecto"
             End If
