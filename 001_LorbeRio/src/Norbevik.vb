@@ -51,7 +51,7 @@ Public Class Norbevik
     End Function
     ''' <summary>
     ''' Adds one string pair to a flat JSON object. jlJSON("A","1") gives {"A":"1"}, and passing
-    ''' that back with ("B","2") gives {"A":"1","B":"2"}. Values are inserted as given.
+    ''' that back with ("B","2") gives {"A":"1","B":"2"}. Backslashes and double quotes in values are escaped.
     ''' </summary>
     Private Function jlJSON(ByVal Nombre As String, ByVal Valor As String, Optional ByVal Cadena As String = "") As String
         If Cadena = Space(0) Then
@@ -61,6 +61,7 @@ Public Class Norbevik
                 Cadena = Cadena.Substring(0, Cadena.Length - 1) & ","
             End If
         End If
+        Valor = Replace(Replace(Valor, "\", "\\"), """", "\""")
         Cadena = Cadena & """" & Nombre & """:""" & Valor & """}"
         Return Cadena
     End Function
