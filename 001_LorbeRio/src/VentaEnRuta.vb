@@ -14,19 +14,22 @@ Public Class VentaEnRuta
             Dim ftpRequest As FtpWebRequest = FtpWebRequest.Create("ftp://" & stRutaServ)
             ftpRequest.Method = WebRequestMethods.Ftp.DownloadFile
             ftpRequest.Credentials = New NetworkCredential(stUsuario, stContrasena)
-            Dim FtpWebResponse As FtpWebResponse = ftpRequest.GetResponse()
+            Using FtpWebResponse As FtpWebResponse = ftpRequest.GetResponse()
             Dim fileStream As Stream = FtpWebResponse.GetResponseStream()
-            Dim fileStreamReader As New StreamReader(fileStream)
+            Using fileStreamReader As New StreamReader(fileStream)
             Dim stFX As String = fileStreamReader.ReadToEnd()
             ' An existing file at stRutaDes is overwritten.
-            Dim f As FileStream = File.Create(stRutaDes)
+            Using f As FileStream = File.Create(stRutaDes)
             ' The download is read as text and re-encoded as UTF-8, so only text files arrive
             ' unchanged.
             Dim bytes() As Byte = (New UTF8Encoding(True)).GetBytes(stFX)
             f.Write(bytes, 0, bytes.Length)
             f.Close()
+            End Using
             fileStreamReader.Close()
+            End Using
             FtpWebResponse.Close()
+            End Using
             stR = True
         Catch ex As Exception
         End Try
