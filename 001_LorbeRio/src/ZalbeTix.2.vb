@@ -1,6 +1,7 @@
 Imports System.Net
 Imports System.IO
 Imports System.Net.Http
+Imports System.Globalization
 
 ''' <summary>
 ''' Client for the invoicing web service. Each call posts form fields to api.php under mvURL and
@@ -96,6 +97,7 @@ Public Class ZalbeTix
 
                 ' The error body is read here, but the caller only gets the status code.
                 statusCode = DirectCast(exception2.Response, HttpWebResponse).StatusCode
+                exception2.Response.Close()
             Else
                 Dim errorText As String = Space(0)
                 statusCode = HttpStatusCode.ExpectationFailed
@@ -157,11 +159,11 @@ Public Class ZalbeTix
 
         ' Starts with "&" because it is appended right after "action=addclient". A new client is
         ' always sent with status=0.
-        BodyDeInformacion = "&rfc=" & RFC & "&nombre=" & Nombre & "&atencion=" & Atencion & "&curp=" & CURP &
-                        "&email1=" & Email1 & "&email2=" & Email2 & "&telefono=" & Telefono & "&calle=" & Calle &
-                        "&num_ext=" & Num_ext & "&num_int=" & Num_int & "&cp=" & CP & "&referencia=" & Referencia &
-                        "&localidad=" & Localidad & "&ciudad=" & Ciudad & "&estado=" & Estado & "&status=0" &
-                        "&pais=" & Pais & "&tipopersona=" & TipoPersona & "&uso=" & Uso & "&regimen=" & Regimen
+        BodyDeInformacion = "&rfc=" & WebUtility.UrlEncode(RFC) & "&nombre=" & WebUtility.UrlEncode(Nombre) & "&atencion=" & WebUtility.UrlEncode(Atencion) & "&curp=" & WebUtility.UrlEncode(CURP) &
+                        "&email1=" & WebUtility.UrlEncode(Email1) & "&email2=" & WebUtility.UrlEncode(Email2) & "&telefono=" & WebUtility.UrlEncode(Telefono) & "&calle=" & WebUtility.UrlEncode(Calle) &
+                        "&num_ext=" & WebUtility.UrlEncode(Num_ext) & "&num_int=" & WebUtility.UrlEncode(Num_int) & "&cp=" & WebUtility.UrlEncode(CP) & "&referencia=" & WebUtility.UrlEncode(Referencia) &
+                        "&localidad=" & WebUtility.UrlEncode(Localidad) & "&ciudad=" & WebUtility.UrlEncode(Ciudad) & "&estado=" & WebUtility.UrlEncode(Estado) & "&status=0" &
+                        "&pais=" & WebUtility.UrlEncode(Pais) & "&tipopersona=" & WebUtility.UrlEncode(TipoPersona) & "&uso=" & WebUtility.UrlEncode(Uso) & "&regimen=" & WebUtility.UrlEncode(Regimen)
 
         res = PostResponse(mvURL & "api.php", "action=addclient" & BodyDeInformacion, statusCode)
         If res IsNot Nothing Then
@@ -188,8 +190,8 @@ Public Class ZalbeTix
         If shN > 0 Then stNombreXML = Mid(stNombreXML, shN + 1)
 
         stBody = "action=updaterequest"
-        ' Numbers become text in the current culture's format.
-        stBody &= "&id_request=" & lnIdSolicitud & "&cantidad=" & dbTotal & "&no_factura=" & stSerieYfactura & "&factura_pdf=" & stNombrePDF & "&factura_xml=" & stNombreXML
+        ' The total is formatted with the invariant culture, so 1234.5 is always sent as "1234.5".
+        stBody &= "&id_request=" & lnIdSolicitud & "&cantidad=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&no_factura=" & stSerieYfactura & "&factura_pdf=" & stNombrePDF & "&factura_xml=" & stNombreXML
         res = PostResponse(mvURL & "api.php", stBody, statusCode)
         If res IsNot Nothing Then
             jsonDataString = System.Text.Encoding.UTF8.GetString(res)
@@ -264,7 +266,7 @@ Public Class ZalbeTix
 
         ' Sends noTicket=0 plus a serie. EnviarTicket sends the opposite, noRemision=0 and no
         ' serie.
-        stCuerpo &= "&totalVenta=" & dbTotal & "&noTicket=0" &
+        stCuerpo &= "&totalVenta=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&noTicket=0" &
                     "&fechaVenta=" & stFValor & "&noRemision=" & dbNoRemis &
                     "&serie=" & stSerieRemis & "&facturacionClave=" & stFacturacionClave
 
@@ -292,7 +294,7 @@ Public Class ZalbeTix
 
         stFValor = Format(DateValue(CType(dtfechaVenta, String)), "yyyy-MM-dd")
 
-        stCuerpo &= "&totalVenta=" & dbTotal & "&noTicket=" & dbNoTicket &
+        stCuerpo &= "&totalVenta=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&noTicket=" & dbNoTicket &
                     "&fechaVenta=" & stFValor & "&noRemision=0" & "&facturacionClave=" & stFacturacionClave
 
         res = PostResponse(mvURL & "api.php", stCuerpo, statusCode)
