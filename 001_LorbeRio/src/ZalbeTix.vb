@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text
+Imports System.Globalization
 Imports Newtonsoft.Json.Linq
 Imports Newtonsoft.Json
 
@@ -97,7 +98,7 @@ Public Class ZalbeTix
             stream.Write(bytes, 0, bytes.Length)
             stream.Close()
 
-            Dim response As WebResponse = request.GetResponse()
+            Using response As WebResponse = request.GetResponse()
             stream = response.GetResponseStream()
             Dim ms = New MemoryStream()
             Dim n = 0
@@ -113,6 +114,7 @@ Public Class ZalbeTix
 
             stream.Close()
             response.Close()
+            End Using
 
             statusCode = HttpStatusCode.OK
         Catch ex As WebException
@@ -125,6 +127,8 @@ Public Class ZalbeTix
                 Dim responseString As String = reader.ReadToEnd()
 
                 statusCode = (CType(ex.Response, System.Net.HttpWebResponse)).StatusCode
+                reader.Close()
+                ex.Response.Close()
             Else
                 Dim stCadena As String
                 stCadena = Space(0)
@@ -196,9 +200,9 @@ Public Class ZalbeTix
         Dim stCadena As String
 
         stCadena = "action=updaterequest"
-        ' The values are not escaped. The & operator formats dbTotal using the current culture, so
-        ' in a comma-decimal culture 1234.5 is sent as "1234,5".
-        stCadena &= "&id_request=" & lnIdSolicitud & "&cantidad=" & dbTotal & "&no_factura=" & stSerieYfactura & "&factura_pdf=" & stNombrePDF & "&factura_xml=" & stNombreXML
+        ' The values are not escaped. dbTotal is formatted with the invariant culture, so 1234.5 is
+        ' always sent as "1234.5".
+        stCadena &= "&id_request=" & lnIdSolicitud & "&cantidad=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&no_factura=" & stSerieYfactura & "&factura_pdf=" & stNombrePDF & "&factura_xml=" & stNombreXML
         ExtPostResponse = PostResponse(mvURL + "api.php", stCadena, ExtPostStatus)
         If ExtPostResponse IsNot Nothing Then
 
@@ -285,7 +289,7 @@ Public Class ZalbeTix
         stCadena = "action=setticket"
 
         stFechai = Format$(DateValue(dtfechaVenta), "yyyy-MM-dd")
-        stCadena = stCadena & "&totalVenta=" & dbTotal & "&noTicket=" & 0 & "&fechaVenta=" & stFechai & "&noRemision=" & dbNoRemis & "&serie=" & stSerieRemis & "&facturacionClave=" & stFacturacionClave
+        stCadena = stCadena & "&totalVenta=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&noTicket=" & 0 & "&fechaVenta=" & stFechai & "&noRemision=" & dbNoRemis & "&serie=" & stSerieRemis & "&facturacionClave=" & stFacturacionClave
         ExtPostResponse = PostResponse(mvURL + "api.php", stCadena, ExtPostStatus)
         Dim stRes As String
         If ExtPostResponse IsNot Nothing Then
@@ -318,7 +322,7 @@ Public Class ZalbeTix
         stCadena = "action=setticket"
 
         stFechai = Format$(DateValue(dtfechaVenta), "yyyy-MM-dd")
-        stCadena = stCadena & "&totalVenta=" & dbTotal & "&noTicket=" & dbNoTicket & "&fechaVenta=" & stFechai & "&noRemision=" & 0 & "&facturacionClave=" & stFacturacionClave
+        stCadena = stCadena & "&totalVenta=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&noTicket=" & dbNoTicket & "&fechaVenta=" & stFechai & "&noRemision=" & 0 & "&facturacionClave=" & stFacturacionClave
         ExtPostResponse = PostResponse(mvURL + "api.php", stCadena, ExtPostStatus)
         Dim stRes As String
         If ExtPostResponse IsNot Nothing Then
