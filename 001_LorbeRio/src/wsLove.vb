@@ -47,10 +47,13 @@ Public Class WSlove
                 .ContentType = "application/x-www-form-urlencoded"
             End With
             ' A non-success status code throws WebException, so it ends up in the catch block.
-            Dim myHttpWebResponse As HttpWebResponse = myHttpWebRequest.GetResponse()
-            myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
-            mvRetorno = myStreamReader.ReadToEnd
-            myStreamReader.Close()
+            Using myHttpWebResponse As HttpWebResponse = myHttpWebRequest.GetResponse()
+                myStreamReader = New StreamReader(myHttpWebResponse.GetResponseStream())
+                Using myStreamReader
+                    mvRetorno = myStreamReader.ReadToEnd
+                    myStreamReader.Close()
+                End Using
+            End Using
         Catch x As Exception
             Ok = False
             mvError = x.Message
@@ -78,22 +81,22 @@ Public Class WSlove
     End Function
     Public Function ArticuloClave(Clave As String) As String
         prMetodo = "GET"
-        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + Clave) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + WebUtility.UrlEncode(Clave)) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function ArticuloInventario(Clave As String, Inventario As String) As String
         prMetodo = "PUT"
-        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + Clave + "&inventario=" + Inventario) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + WebUtility.UrlEncode(Clave) + "&inventario=" + Inventario) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function ArticuloQuitar(Clave As String) As String
         prMetodo = "DELETE"
-        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + Clave) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + WebUtility.UrlEncode(Clave)) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function ArticuloAgrega(Codigo As String, Nombre As String, Texto As String, Descrip As String, TextoCorto As String, IdCatego As String, IdMarca As String, CostoRegules As String, Costo As String, Inventario As String, Estatus As String) As String
         prMetodo = "POST"
-        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + Codigo + "&nombre=" + Nombre + "&texto=" + Texto + "&descripcion=" + Descrip + "&texto_corto=" + TextoCorto + "&id_categoria=" + IdCatego + "&id_marca=" + IdMarca + "&costo_regular=" + CostoRegules + "&costo=" + Costo + "&inventario=" + Inventario + "&estatus=" + Estatus) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "articulos.php?codigo=" + WebUtility.UrlEncode(Codigo) + "&nombre=" + WebUtility.UrlEncode(Nombre) + "&texto=" + WebUtility.UrlEncode(Texto) + "&descripcion=" + WebUtility.UrlEncode(Descrip) + "&texto_corto=" + WebUtility.UrlEncode(TextoCorto) + "&id_categoria=" + IdCatego + "&id_marca=" + IdMarca + "&costo_regular=" + CostoRegules + "&costo=" + Costo + "&inventario=" + Inventario + "&estatus=" + Estatus) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function Categorias() As String
@@ -108,13 +111,13 @@ Public Class WSlove
     End Function
     Public Function CategoriaAgregar(Id As String, Nombre As String, Estatus As String)
         prMetodo = "POST"
-        If LeerWebServiceGET(mvURL + "categorias.php?id_categoria=" + Id + "&nombre=" + Nombre + "&estatus=" + Estatus) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "categorias.php?id_categoria=" + Id + "&nombre=" + WebUtility.UrlEncode(Nombre) + "&estatus=" + Estatus) Then Return mvRetorno
         Return mvRetorno
     End Function
 
     Public Function CategoriaCambiar(IdCategoria As String, Nombre As String, Estatus As String) As String
         prMetodo = "PUT"
-        If LeerWebServiceGET(mvURL + "categorias.php?id_categoria=" + IdCategoria + "&nombre=" + Nombre + "&estatus=" + Estatus) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "categorias.php?id_categoria=" + IdCategoria + "&nombre=" + WebUtility.UrlEncode(Nombre) + "&estatus=" + Estatus) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function CategoriaQuitar(IdCatego As String) As String
@@ -134,13 +137,12 @@ Public Class WSlove
     End Function
     Public Function MarcaNueva(IdMarca As String, Nombre As String, Estatus As String) As String
         prMetodo = "POST"
-        If LeerWebServiceGET(mvURL + "marcas.php?id_marca=" + IdMarca + "&nombre=" + Nombre + "&estatus=" + Estatus) Then Return mvRetorno
-        MsgBox(mvError)
+        If LeerWebServiceGET(mvURL + "marcas.php?id_marca=" + IdMarca + "&nombre=" + WebUtility.UrlEncode(Nombre) + "&estatus=" + Estatus) Then Return mvRetorno
         Return Nothing
     End Function
     Public Function MarcaCambiar(IdMarca As String, Nombre As String, Estatus As String) As String
         prMetodo = "PUT"
-        If LeerWebServiceGET(mvURL + "marcas.php?id_marca=" + IdMarca + "&nombre=" + Nombre + "&estatus=" + Estatus) Then Return mvRetorno
+        If LeerWebServiceGET(mvURL + "marcas.php?id_marca=" + IdMarca + "&nombre=" + WebUtility.UrlEncode(Nombre) + "&estatus=" + Estatus) Then Return mvRetorno
         Return mvRetorno
     End Function
     Public Function MarcaQuitar(IdMarca As String) As String
@@ -186,10 +188,11 @@ Public Class WSlove
                 ' The whole file is read into memory before upload. A missing or unreadable file
                 ' also ends in False.
                 Dim fileContents As Byte() = System.IO.File.ReadAllBytes(archivo)
-                Dim writer As Stream = myFtp.GetRequestStream()
-                writer.Write(fileContents, 0, fileContents.Length)
-                writer.Close()
-                writer.Dispose()
+                Using writer As Stream = myFtp.GetRequestStream()
+                    writer.Write(fileContents, 0, fileContents.Length)
+                    writer.Close()
+                    writer.Dispose()
+                End Using
                 Ok = True
             Catch x As Exception
                 Ok = False

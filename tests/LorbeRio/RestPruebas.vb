@@ -149,10 +149,12 @@ Public Class RestPruebas
 
     <Fact> Public Sub WSloveCatalogosArticulosEImagenes()
         Dim w As New WSlove() With {.URL = "http://127.0.0.1:8814/ws/"}
-        Assert.Contains("""nombre"":""Cascos""", w.CategoriaAgregar(Unico, "Cascos", "1"))
-        Assert.Contains("""nombre"":""Rider""", w.MarcaNueva(Unico, "Rider", "1"))
-        Assert.Contains("Rider Pro", w.MarcaCambiar(Unico, "Rider Pro", "1"))
-        Assert.Contains("Articulo agregado", w.ArticuloAgrega(Unico, "Casco", "t", "d", "c", Unico, Unico, "800", "720", "4", "1"))
+        ' Names with "&", "#" or "+" reach the service whole.
+        Assert.Contains("""nombre"":""Cascos & guantes""", w.CategoriaAgregar(Unico, "Cascos & guantes", "1"))
+        Assert.Contains("""nombre"":""Rider #1""", w.MarcaNueva(Unico, "Rider #1", "1"))
+        Assert.Contains("Rider & Co+", w.MarcaCambiar(Unico, "Rider & Co+", "1"))
+        Assert.Contains("Articulo agregado", w.ArticuloAgrega(Unico, "Casco & visera", "t", "d", "c", Unico, Unico, "800", "720", "4", "1"))
+        Assert.Contains("""nombre"":""Casco & visera""", w.ArticuloClave(Unico))
         Assert.Contains("""inventario"":""9""", w.ArticuloInventario(Unico, "9"))
         File.WriteAllBytes(Dir & "\" & Unico & ".png", {137, 80, 78, 71})
         Assert.True(w.SubirArchivo(Dir, Unico & ".png", FTP, "lorbe", "lorbe123", "imagenes"))
