@@ -27,7 +27,7 @@ Public Class ComoDePZ
                 deBdD.AddNewEdit()
                 deBdD.AgregaCampo("Producto", ClaveProducto, "'")
                 deBdD.AgregaCampo("Fecha", Format(Now, "yyyy-MM-dd"), "'")
-                deBdD.AgregaCampo("Hora", Format(Now, "hh:mm"), "'")
+                deBdD.AgregaCampo("Hora", Format(Now, "HH:mm"), "'")
                 deBdD.AgregaCampo("Entrada", snEntrada.ToString)
                 deBdD.AgregaCampo("Salida", snSalida.ToString)
                 deBdD.AgregaCampo("ExistenciaAnterior", snExistenciaAnterior.ToString)
@@ -50,6 +50,7 @@ Public Class ComoDePZ
                 End If
             End If
         End If
+        If odrPuntero IsNot Nothing Then odrPuntero.Close()
         Return intRegreso
     End Function
 End Class
