@@ -171,8 +171,7 @@ INSERT INTO productos (Clave, Descrip, Linea, Marca, UnidadMedida, Existencia, C
   Precio1, forCampo1, forFactor1, forOperador1, Servicio) VALUES
  ('RES01', 'RES EN CANAL (muestra)', 1, 1, 1, 100, 80, 80, 0, 100, 'Costo', 1.25, 'X', 0),
  ('BIST01', 'BISTEC DE RES (muestra)', 1, 1, 1, 0, 0, 0, 0, 150, '', 0, '', 0),
- ('CAM01', 'CAMISA (muestra)', 2, 1, 2, 12, 100, 100, 16, 199, '', 0, '', 0),
- ('MANO01', 'MANO DE OBRA (muestra)', 1, 1, 1, 10, 30, 30, 0, 50, '', 0, '', 1);
+ ('CAM01', 'CAMISA (muestra)', 2, 1, 2, 12, 100, 100, 16, 199, '', 0, '', 0);
 INSERT INTO anexoproductos (Producto, v2eeColores, v2eeTallas, v2eeLotes) VALUES ('CAM01', 1, 2, 0);
 INSERT INTO v2ee_colorytalla_lista (Tipo, Clave) VALUES (1, 'BASICOS'), (2, 'CHICA A GRANDE');
 INSERT INTO v2ee_referencias (Tipo, Referencia, MuestraColor) VALUES

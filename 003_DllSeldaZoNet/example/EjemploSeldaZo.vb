@@ -135,15 +135,15 @@ Public Module EjemploSeldaZo
                                                            pz.ActualizaPreciosXform("RES01")
                                                            Return Fila("SELECT Costo, forCampo1, forOperador1, forFactor1, Precio1 FROM productos WHERE Clave = 'RES01'")
                                                        End Function)
-        ' MANO01 keeps 10 at 30; its average is recomputed, since it is a service and "Servicios" is on.
-        Paso("ComoDePZ.CosteaProm(MANO01, 10 at 40)", Function()
+        ' CAM01 keeps 12 at 100; its average is recomputed, since it is stocked and "Servicios" is on.
+        Paso("ComoDePZ.CosteaProm(CAM01, 10 at 40)", Function()
                                                           Using cnn As New Odbc.OdbcConnection(Conexion)
                                                               cnn.Open()
-                                                              Dim dr = New Odbc.OdbcCommand("SELECT * FROM productos WHERE Clave = 'MANO01'", cnn).ExecuteReader()
+                                                              Dim dr = New Odbc.OdbcCommand("SELECT * FROM productos WHERE Clave = 'CAM01'", cnn).ExecuteReader()
                                                               dr.Read()
                                                               pz.CosteaProm(dr, 10, 40)
                                                           End Using
-                                                          Return Fila("SELECT CostoProm FROM productos WHERE Clave = 'MANO01'")
+                                                          Return Fila("SELECT CostoProm FROM productos WHERE Clave = 'CAM01'")
                                                       End Function)
 
         ' V2ExistenciasExternas and Procesos, the host's other entry points.

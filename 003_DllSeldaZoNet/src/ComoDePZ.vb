@@ -159,7 +159,9 @@ Public Class ComoDePZ
 				ElseIf shIndDato <= 5 Then
 					snFactor = tablProd(snCampo)
 				Else
-					snFactor = rstMasPrcs("Precio")
+					Dim rstRef As OdbcDataReader = Nothing
+					dePrecios(rstRef, stProducto, shIndDato)
+					snFactor = rstRef("Precio")
 				End If
 
 				'Aumentar impuestos al costo, antes de validar la fórmula, para que permita aumentar después el margen de utilidad:
@@ -240,8 +242,8 @@ Public Class ComoDePZ
 		If stTabla = Nothing Then
 			deBdD.GrabaDato(stDatoTablaFolios, inFolioPropuesto, pblDG.cnnBdD, "sistema")
 		Else
-			' Numbers already used as a key in stTabla are skipped. A query that throws also
-			' counts as used and moves on.
+			' Numbers already used as a key in stTabla are skipped. A query that throws passes
+			' its exception to the caller.
 			Do
 				Try
 					If deBdD.LastRec(pblDG.cnnBdD, stTabla & " WHERE " & stCampoLlave & " = " & inFolioPropuesto.ToString) > 0 Then
@@ -253,7 +255,7 @@ Public Class ComoDePZ
 						Exit Do
 					End If
 				Catch ex As Exception
-					inFolioPropuesto += 1
+					Throw
 				End Try
 			Loop
 		End If
@@ -274,7 +276,7 @@ Public Class ComoDePZ
 		Dim sbExisteAlm As Boolean = True
 		Dim snCampo As String = Nothing
 
-		If tablProd("Servicio") = 0 Then sbExisteAlm = False
+		If tablProd("Servicio") <> 0 Then sbExisteAlm = False
 
 		If sbExisteAlm AndAlso CBool(Not CBool(LeeDato("Servicios", "configura"))) Then sbExisteAlm = False
 
@@ -369,7 +371,7 @@ Public Class ComoDePZ
 					.AddNewEdit()
 					.AgregaCampo("Producto", ClaveProducto, "'")
 					.AgregaCampo("Fecha", Format(Now, "yyyy-MM-dd"), "'")
-					.AgregaCampo("Hora", Format(Now, "hh:mm"), "'")
+					.AgregaCampo("Hora", Format(Now, "HH:mm"), "'")
 					.AgregaCampo("Entrada", snEntrada.ToString, Nothing)
 					.AgregaCampo("Salida", snSalida.ToString, Nothing)
 					.AgregaCampo("ExistenciaAnterior", sniExAnterior.ToString, Nothing)
@@ -393,6 +395,7 @@ Public Class ComoDePZ
 				End With
 			End If
 		End If
+		If rstProdH IsNot Nothing Then rstProdH.Close()
 
 	End Function
 	''' <summary>
@@ -448,7 +451,7 @@ Public Class ComoDePZ
 				.AddNewEdit()
 				.AgregaCampo("Producto", stProducto, "'")
 				.AgregaCampo("Fecha", Format(Now, "yyyy-MM-dd"), "'")
-				.AgregaCampo("Hora", Format(Now, "hh:mm:ss"), "'")
+				.AgregaCampo("Hora", Format(Now, "HH:mm:ss"), "'")
 				.AgregaCampo("Usuario", stUsuario, "'")
 				.AgregaCampo("PrecioAnterior", dbPrecioAnterior.ToString, Nothing)
 				.AgregaCampo("PrecioNuevo", dbPrecioNuevo.ToString, Nothing)

@@ -98,10 +98,10 @@ Public Class SeldaZoPruebas
         Assert.Equal(8.0, adicional, 6)
     End Sub
 
-    ' The average cost of a product with stock, as CosteaProm computes it when "Servicios" is on.
+    ' The average cost of a stocked product (Servicio 0), as CosteaProm computes it when "Servicios" is on.
     <Fact> Public Sub CosteaPromPromedia()
         Dim clave = "PC" & Unico
-        Valor("INSERT INTO productos (Clave, Servicio, Existencia, CostoProm) VALUES ('" & clave & "', 1, 10, 30)")
+        Valor("INSERT INTO productos (Clave, Servicio, Existencia, CostoProm) VALUES ('" & clave & "', 0, 10, 30)")
         Using cnn As New OdbcConnection(Conexion)
             cnn.Open()
             Dim dr = New OdbcCommand("SELECT * FROM productos WHERE Clave = '" & clave & "'", cnn).ExecuteReader()
