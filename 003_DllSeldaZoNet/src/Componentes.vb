@@ -89,6 +89,7 @@ Public Class V2ExistenciasExternas
         Dim laForma As New frmCrneCatProcesos
 
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Colores()
         Dim laForma As New frmCatalogo
@@ -98,10 +99,12 @@ Public Class V2ExistenciasExternas
         ' *
         laForma.mvQueEs = 1
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Function Configurar() As Boolean
         Dim laForma As New frmConfiguracion
         laForma.ShowDialog()
+        laForma.Dispose()
         ' True only when the shared pblVar holds "S" once the dialog has closed.
         Configurar = pblVar = "S"
     End Function
@@ -114,6 +117,7 @@ Public Class V2ExistenciasExternas
         laForma.pbProducto = elProducto
         laForma.lblExistencia.Text = CStr(dbExistencia)
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Lotes()
         Dim laForma As New frmCatalogo
@@ -123,6 +127,7 @@ Public Class V2ExistenciasExternas
         ' *
         laForma.mvQueEs = 3
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Pedimentos()
         Dim laForma As New frmCatalogo
@@ -132,6 +137,7 @@ Public Class V2ExistenciasExternas
         ' *
         laForma.mvQueEs = 5
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Series()
         Dim laForma As New frmCatalogo
@@ -141,6 +147,7 @@ Public Class V2ExistenciasExternas
         ' *
         laForma.mvQueEs = 4
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Tallas()
         Dim laForma As New frmCatalogo
@@ -150,11 +157,13 @@ Public Class V2ExistenciasExternas
         ' *
         laForma.mvQueEs = 2
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub Ubicaciones()
         Dim laForma As New frmUbicaciones
 
         laForma.ShowDialog()
+        laForma.Dispose()
     End Sub
     Public Sub GrabarExistenciaDeLista(ByVal elTipo As Byte, _
                 ByVal stReferencia As String, _
@@ -209,6 +218,7 @@ Public Class V2ExistenciasExternas
         mvPartida = 0
         laConsulta.mvClase = Me
         laConsulta.ShowDialog()
+        laConsulta.Dispose()
     End Sub
 
 End Class

@@ -60,12 +60,14 @@ Public Class DllSeldaZoNet
     Public Function Configurar() As Boolean
         Dim frmEsta As New frmConfiguracion()
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
         ' True only when frmConfiguracion left pblVar set to "S".
         Return pblVar = "S"
     End Function
     Public Sub CatalogoProcesosCarne()
         Dim frmEsta As New frmCrneCatProcesos()
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub ConsultarProducto(ByVal elProducto As String, ByVal dbExistencia As Double)
         Dim frmEsta As New frmDelProducto()
@@ -73,6 +75,7 @@ Public Class DllSeldaZoNet
         ' The double is shown through implicit conversion to text.
         frmEsta.lblExistencia.Text = dbExistencia
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub DshBrdProcesos()
         ' Opens a new menu only when VentanaAbierta reports no frmDshBrdProducto. Unlike the
@@ -87,30 +90,36 @@ Public Class DllSeldaZoNet
         ' mvQueEs selects the catalogue: 1 colours, 2 sizes, 3 lots, 4 series, 5 pedimentos.
         frmEsta.mvQueEs = 1
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub Tallas()
         Dim frmEsta As New frmCatalogo()
         frmEsta.mvQueEs = 2
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub Lotes()
         Dim frmEsta As New frmCatalogo()
         frmEsta.mvQueEs = 3
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub Series()
         Dim frmEsta As New frmCatalogo()
         frmEsta.mvQueEs = 4
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub Pedimentos()
         Dim frmEsta As New frmCatalogo()
         frmEsta.mvQueEs = 5
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub Ubicaciones()
         Dim frmEsta As New frmUbicaciones()
         frmEsta.ShowDialog()
+        frmEsta.Dispose()
     End Sub
     Public Sub GrabarExistenciaDeLista(ByVal elTipo As Byte, ByVal stReferencia As String, _
         ByVal IdProducto As Integer, ByVal IdAlmacen As Integer, _
