@@ -22,6 +22,7 @@ Public Class EdicionDataGrid
     End Structure
     'variables privadas
     Private blEsFecha As Boolean 'para saber si se debe validar fecha
+    Private inLongAnterior As Integer 'longitud previa del texto editado
     ''' <summary>
     ''' Starts empty (Length 0). Entries keep the order of the AgregaColumna calls, and
     ''' el_CellEndEdit uses that order, not the grid's column order, to pick the next cell.
@@ -43,13 +44,14 @@ Public Class EdicionDataGrid
             ' Types the separator after day and month: "12" becomes "12/", "12/05" becomes
             ' "12/05/". The Right check keeps a "/" the user typed from being doubled. The sent
             ' key goes through dText_KeyPress like a typed one.
-            If Len(stTexto) = 2 Or Len(stTexto) = 5 Then
+            If (Len(stTexto) = 2 Or Len(stTexto) = 5) And Len(stTexto) > inLongAnterior Then
                 If Right(stTexto, 1) <> "/" Then
                     'escribe la /
                     SendKeys.Send("/")
                 End If
             End If
         End If
+        inLongAnterior = Len(stTexto)
     End Sub
     Private Sub dText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim stCaracter As String
@@ -95,6 +97,8 @@ Public Class EdicionDataGrid
         ' The edited text before the new key is added. The "-" and "." checks only look for
         ' presence anywhere in it, not position.
         Dim stTexto As String = mvDTG.CurrentCell.GetEditedFormattedValue(xFlex.Row(), DataGridViewDataErrorContexts.Display)
+        ' The selected text is replaced by the key, so it does not count.
+        If mvDTG.IsCurrentCellInEditMode Then stTexto = dText.Text.Remove(dText.SelectionStart, dText.SelectionLength)
         Dim shInd As Short
         'buscar plantilla de la columna
         'si se esta usando backspace, entonces
@@ -277,7 +281,8 @@ Public Class EdicionDataGrid
         'la plantilla esta definida en el formulario, sin embargo
         'si está defininda otra, entonces igual
         'verifica si ese tipo de ataca es fecha
-        blEsFecha = (axColums(shCual).Tipo = 3)
+        blEsFecha = (shCual > -1 AndAlso axColums(shCual).Tipo = 3)
+        inLongAnterior = Len(dText.Text)
         AddHandler dText.TextChanged, AddressOf Me.dText_TextChanged
 
         ' The grid reuses one editing control for many cells, so each handler is removed before
