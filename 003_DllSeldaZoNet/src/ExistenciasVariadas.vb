@@ -210,7 +210,7 @@ Public Class ExistenciasVariadas
             IdC = jlVal(elForm.dtgReja.Columns(shColumna - 2).HeaderText)
         End If
 
-        dblValor = jlGRIDS.TextMatrix(inRenglon, shColumna)
+        dblValor = jlVal(jlGRIDS.TextMatrix(inRenglon, shColumna))
 
         IdCelda = Nothing
         NbrTable = elForm.mvClase.TablaTemporal & " WHERE Partida = " & Partida.ToString & " AND " & NbrCampoP &
