@@ -283,6 +283,7 @@ Module Principal
             Else
                 stTexto = drRegi.Item(0)
             End If
+            drRegi.Close()
 
             ' Comparing a string with Nothing treats Nothing as "", so an empty stZZZ also skips
             ' the replacement.
@@ -409,7 +410,8 @@ Module Principal
 
         ' This depends on blRetNumBoton keeping its default of True, so the result is a number;
         ' button 1 is "&Sí".
-        blEsta = CDbl(jlMsgBox(stPregunta, stTitulo, {"&Sí", "&No"}, System.Windows.Forms.MessageBoxIcon.Question)) = 1
+        blEsta = CDbl(jlMsgBox(stPregunta, stTitulo, {"&Sí", "&No"}, System.Windows.Forms.MessageBoxIcon.Question, _
+                BotonDefault:=CByte(If(blNoDefault, 2, 1)))) = 1
 
         Return blEsta
     End Function
