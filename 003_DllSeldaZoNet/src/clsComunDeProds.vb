@@ -108,7 +108,7 @@ Public Class clsComunDeProds
                         dtgReja.Columns(i).HeaderText = "Cant." & IIf(blReubica, " a enviar", Nothing)
                     End If
                     Try
-                        dtgReja.Columns(i - 1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                        dtgReja.Columns(If(blEnMovs, i - 1, i)).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         If blEnMovs Then
                             dtgReja.Columns(i).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                         End If
@@ -444,7 +444,7 @@ Public Class clsComunDeProds
         Dim stCaducidad As String
         ' When TablaTmpEEs is given, writes go through that table. The DELETE below always uses
         ' mvTablaExistencias.
-        If TablaTmpEEs <> Nothing Then Existencias.TablaExistencias = TablaTmpEEs
+        If TablaTmpEEs <> Nothing Then Existencias.TablaExistencias = TablaTmpEEs Else Existencias.TablaExistencias = mvTablaExistencias
         BuscarAlmacen(cmbAlmacenes, inIdAlmacen, stAlmacen)
         BuscarUbicacion(cmbPosiciones, inIdAlmacen, inIdUbicacion, stAlmacen)
         For i = 0 To dtgReja.Rows.Count - 1
