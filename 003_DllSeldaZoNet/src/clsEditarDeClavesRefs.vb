@@ -317,7 +317,7 @@ Public Class clsEditarDeClavesRefs
     End Sub
     Public Sub TomarColor(ByVal elDTG As DataGridView)
         Dim dlg As New ColorDialog
-        ' Stays -9 when the dialog is not confirmed, and that value is still stored below.
+        ' Stays -9 when the dialog is not confirmed, and then the cell and the stored colour are left as they are.
         Dim intCodigo As Integer = -9
         Dim byIndice As Byte
         Dim mvrColores(15) As Integer
@@ -347,11 +347,13 @@ Public Class clsEditarDeClavesRefs
         For byIndice = 0 To mvrColores.Length - 1
             deBdD.GrabaDato("v2EE_Color" & byIndice.ToString, mvrColores(byIndice), pblDG.cnnBdD, "configura")
         Next
-        'El color seleccionado
-        elDTG(2, elDTG.CurrentCell.RowIndex).Style.BackColor = ColorTranslator.FromWin32(intCodigo)
-        'Grabo el código en la base de datos
-        deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_referencias SET MuestraColor = " & intCodigo.ToString & _
-            " WHERE Id = " & elDTG(0, elDTG.CurrentCell.RowIndex).Value.ToString, True)
+        If intCodigo <> -9 Then
+            'El color seleccionado
+            elDTG(2, elDTG.CurrentCell.RowIndex).Style.BackColor = ColorTranslator.FromWin32(intCodigo)
+            'Grabo el código en la base de datos
+            deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_referencias SET MuestraColor = " & intCodigo.ToString & _
+                " WHERE Id = " & elDTG(0, elDTG.CurrentCell.RowIndex).Value.ToString, True)
+        End If
     End Sub
     Public Sub ValidaEdicion(ByVal e As DataGridViewCellValidatingEventArgs, _
                              ByVal elDtG As DataGridView)
@@ -388,7 +390,9 @@ Public Class clsEditarDeClavesRefs
         If ikey <> Keys.Return Then
             If elDtG.RowCount > 0 Then
                 IniciarLaEdicion(elDtG)
-                SendKeys.Send(UCase(Chr(ikey)))
+                Dim stTecla As String = UCase(Chr(ikey))
+                If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
+                SendKeys.Send(stTecla)
             End If
         End If
     End Sub
