@@ -27,7 +27,7 @@ Public Class clsEditarDelProd
             Else
                 Acepta = Acepta & "/"
             End If
-            If InStr(Acepta, CStr(e.KeyChar)) = 0 Then
+            If InStr(Acepta, CStr(e.KeyChar)) = 0 And e.KeyChar <> ControlChars.Back Then
                 e.Handled = True
                 Beep()
             Else
@@ -104,12 +104,13 @@ Public Class clsEditarDelProd
     End Sub
     Private Sub SiBorraRegistro(elDtG As DataGridView)
 
-        ' Only modes 3 and above delete, and what is deleted is the v2ee_existenciaexterna row
-        ' whose Id sits in column 0. The grid row itself is not removed here. Modes 1 and 2 only
+        ' Only modes 3 and above delete, and what is deleted is the product's v2ee_existenciaexterna
+        ' link to the reference whose Id sits in column 0. The grid row itself is not removed here. Modes 1 and 2 only
         ' beep.
         If mvEditandoQue >= 3 Then
             Dim lnIdRelacion As Integer = elDtG.Item(0, elDtG.CurrentRow.Index).Value
-            deBdD.EjecutarSQL(deBdD, "DELETE FROM v2ee_existenciaexterna WHERE Id = " & lnIdRelacion.ToString, True)
+            Dim elQueCampo As String = If(mvEditandoQue = 3, "IdRefLote", If(mvEditandoQue = 4, "IdRefSerie", "IdRefPedimento"))
+            deBdD.EjecutarSQL(deBdD, "DELETE FROM v2ee_existenciaexterna WHERE IdProducto = " & mvIdProducto.ToString & " AND " & elQueCampo & " = " & lnIdRelacion.ToString & " AND CombinacionEE = 1", True)
             mvEditado = True
         Else
             Beep()
@@ -283,10 +284,11 @@ Public Class clsEditarDelProd
             deBdD.GrabaDato("v2EE_Color" & i.ToString, lnColores(i), pblDG.cnnBdD, "configura")
 
         Next
-        ' On cancel lnColor stays -9. That value is still written to MuestraColor, and
-        ' ConsultaSusReferencias treats -9 as no sample.
-        elDTG.Item(2, elDTG.CurrentCell.RowIndex).Style.BackColor = ColorTranslator.FromWin32(lnColor)
-        deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_referencias SET MuestraColor = " & lnColor.ToString & " WHERE Id = " & elDTG.Item(0, elDTG.CurrentCell.RowIndex).Value.ToString, True)
+        ' On cancel lnColor stays -9 and the stored colour is left as it was.
+        If lnColor <> -9 Then
+            elDTG.Item(2, elDTG.CurrentCell.RowIndex).Style.BackColor = ColorTranslator.FromWin32(lnColor)
+            deBdD.EjecutarSQL(deBdD, "UPDATE v2ee_referencias SET MuestraColor = " & lnColor.ToString & " WHERE Id = " & elDTG.Item(0, elDTG.CurrentCell.RowIndex).Value.ToString, True)
+        End If
 
     End Sub
     Public Sub xKeyDown(e As KeyEventArgs, elDtG As DataGridView)
@@ -310,7 +312,9 @@ Public Class clsEditarDelProd
         If Tecla <> Keys.Enter Then
             If elDtG.RowCount > 0 Then
                 Me.IniciarLaEdicion(elDtG)
-                SendKeys.Send(UCase(Chr(Tecla)))
+                Dim lsTecla As String = UCase(Chr(Tecla))
+                If InStr("+^%~(){}[]", lsTecla) > 0 Then lsTecla = "{" & lsTecla & "}"
+                SendKeys.Send(lsTecla)
             End If
         End If
     End Sub
