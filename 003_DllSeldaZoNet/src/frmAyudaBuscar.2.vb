@@ -93,6 +93,7 @@ Public Class frmAyudaBuscar
                 If AbrirConsulta(Rs, "lineas WHERE Linea = '" & EscaparSql(cmbDatos.Text) & "' LIMIT 1", "Id") Then
                     SumaWhereAnd(W_Where, "P.Linea = " & Rs(0).ToString)
                 End If
+                If Rs IsNot Nothing Then Rs.Close()
             End If
             W_Where = "productos AS P LEFT JOIN lineas AS L ON P.Linea = L.Id" & W_Where
             W_Where &= " ORDER BY P.Descrip"
