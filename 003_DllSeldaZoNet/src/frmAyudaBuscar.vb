@@ -97,6 +97,7 @@ Public Class frmAyudaBuscar
                                  "Id") = True Then
                     SumaWhereAnd(vlWhere, "P.Linea = " & i(0).ToString)
                 End If
+                If i IsNot Nothing Then i.Close()
             End If
             vlWhere = "productos AS P LEFT JOIN lineas AS L ON P.Linea = L.Id" & vlWhere
             vlWhere = vlWhere & " ORDER BY P.Descrip"
