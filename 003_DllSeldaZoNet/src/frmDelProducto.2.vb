@@ -44,6 +44,8 @@ Public Class frmDelProducto
 
     Private Sub frmDelProducto_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim deFormularios As New pelmeDex.deFormularios
+        Dim blConAlmacenes As Boolean = False
+        Dim blConPosiciones As Boolean = False
 
         blEditar = False
         Me.BackColor = ColorTranslator.FromWin32(pblDG.ColorFondo)
@@ -61,12 +63,13 @@ Public Class frmDelProducto
                 ' Setting the index raises cmbAlmacenes_SelectedIndexChanged during Load.
                 cmbAlmacenes.SelectedIndex = 0
                 cmbAlmacenes.Visible = True
+                blConAlmacenes = True
             End If
             If LeeDato("V2EEPosiciones", "configura") Then
-                ' Label4.Visible tells whether a warehouse filter exists. With one, positions are
+                ' blConAlmacenes tells whether a warehouse filter exists. With one, positions are
                 ' loaded per warehouse in cmbAlmacenes_SelectedIndexChanged. Without it, all
                 ' positions are listed here.
-                If Not Label4.Visible Then
+                If Not blConAlmacenes Then
                     cmbPosiciones.Items.Add("*** Indistinto")
                     If AbrirConsulta(dtR, "v2ee_ubicaciones ORDER BY Ubicacion", "Ubicacion") Then
                         While dtR.Read
@@ -77,9 +80,10 @@ Public Class frmDelProducto
                 End If
                 Label5.Visible = True
                 cmbPosiciones.Visible = True
+                blConPosiciones = True
             End If
         End If
-        btnFiltrar.Visible = cmbAlmacenes.Visible Or cmbPosiciones.Visible
+        btnFiltrar.Visible = blConAlmacenes Or blConPosiciones
         If AbrirConsulta(dtR, "productos WHERE Clave = '" & SqlTexto(pbProducto) & "' LIMIT 1", "Descrip, Id") Then
             IdProducto = dtR("Id")
             lblTitulo.Text += (Space(1) & pbProducto & Space(1)) + dtR("Descrip")
@@ -606,6 +610,9 @@ Public Class frmDelProducto
         ElseIf elTipo = 2 Then
             stClave = cmbTallas.Text
         End If
+        dtgReja.Columns.Clear()
+        dtgReja.Rows.Clear()
+        shColIni = 0
         If AbrirConsulta(dtR, "v2ee_colorytalla_lista WHERE Tipo = " & elTipo.ToString & " AND Clave = '" & SqlTexto(stClave) & "' LIMIT 1", "Id") Then
             inIdLista = dtR("Id")
 
