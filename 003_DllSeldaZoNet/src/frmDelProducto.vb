@@ -397,7 +397,7 @@ Public Class frmDelProducto
     Private Sub dtgReja_KeyPress(sender As Object, e As KeyPressEventArgs) Handles dtgReja.KeyPress
         If PosibleEditar() Then
             If elTipo <= 2 Then 'Colores, series, lotes, tallas
-                If dtgReja.Columns(dtgReja.CurrentCell.ColumnIndex).ReadOnly Then
+                If dtgReja.CurrentCell IsNot Nothing AndAlso dtgReja.Columns(dtgReja.CurrentCell.ColumnIndex).ReadOnly Then
                     Beep()
                     dtgReja.EndEdit()
                 Else
