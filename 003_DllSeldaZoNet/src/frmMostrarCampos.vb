@@ -52,7 +52,7 @@ Public Class frmMostrarCampos
         Dim clnOrdens As New Collection
         Dim prmCampos() As String
         Dim prmOrdens() As Short
-        Dim prmI, prmJ, prmTmpN As Byte
+        Dim prmI, prmJ As Integer, prmTmpN As Byte
         Dim prmTmpS As String
         Dim prmTotalColumnas As Byte
         Dim prmRenglon As Short
@@ -251,10 +251,15 @@ Public Class frmMostrarCampos
         ' before the keystroke.
         btnWA.Visible = False
         Application.DoEvents()
-        ' Alt+Print Screen puts an image of the active window on the clipboard. The 900 ms pause
-        ' gives it time to arrive before the clipboard is read.
+        ' Alt+Print Screen puts an image of the active window on the clipboard. The clipboard is
+        ' emptied first and then checked every 900 ms, ten times at most, until the image arrives.
+        Clipboard.Clear()
         SendKeys.SendWait("%{PRTSC}")
-        Sleep(900)
+        Dim prmEsperas As Integer = 0
+        Do
+            Sleep(900)
+            prmEsperas += 1
+        Loop Until Clipboard.ContainsImage() OrElse prmEsperas = 10
         prmMensaje.Images.Add(CType(Clipboard.GetDataObject().GetData("Bitmap"), System.Drawing.Bitmap))
         ' The caption, the 10000 value and the CT-WA-Desktop setting are passed to SendMsg
         ' unchanged.
