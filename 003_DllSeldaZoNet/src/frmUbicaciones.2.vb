@@ -341,7 +341,9 @@ Public Class frmUbicaciones
             Case Else
                 If elDtG.RowCount > 0 Then
                     IniciarLaEdicion(elDtG)
-                    SendKeys.Send(UCase(Chr(iAsc)))
+                    Dim stTecla As String = UCase(Chr(iAsc))
+                    If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
+                    SendKeys.Send(stTecla)
                 End If
         End Select
     End Sub
@@ -423,12 +425,15 @@ Public Class frmUbicaciones
                 ' written. The update runs only when no row has that name. Quotes are doubled for
                 ' the SQL literal, so O'HARA becomes 'O''HARA'.
                 If AbrirConsulta(dtR, "v2ee_almacenes WHERE Almacen = '" & SuNom.Replace("'", "''") & "' LIMIT 1", "Id, Almacen") Then
-                    If Not (dtR.Item(0) = laID) Then
+                    Dim esOtro As Boolean = Not (dtR.Item(0) = laID)
+                    dtR.Close()
+                    If esOtro Then
                         jlMsgBox("Ya existe un almacén como el que intenta modificar (" & SuNom & "). Favor de verificar", "Almacén existente")
                         e.Cancel = True
                         Exit Sub
                     End If
                 Else
+                    If dtR IsNot Nothing Then dtR.Close()
                     deBdD.AddNewEdit()
                     deBdD.AgregaCampo("Almacen", SuNom, "'")
                     deBdD.ActualizarRegistro(pblDG.cnnBdD, "v2ee_almacenes", "Id = " & laID.ToString)
@@ -466,12 +471,15 @@ Public Class frmUbicaciones
                 Dim dtR As Odbc.OdbcDataReader = Nothing
 
                 If AbrirConsulta(dtR, "v2ee_ubicaciones WHERE IdAlmacen = " & inAlmacen.ToString & " AND Ubicacion = '" & SuNom.Replace("'", "''") & "' LIMIT 1", "Id, Ubicacion") Then
-                    If Not (dtR.Item(0) = laID) Then
+                    Dim esOtro As Boolean = Not (dtR.Item(0) = laID)
+                    dtR.Close()
+                    If esOtro Then
                         jlMsgBox("Ya existe una ubicación como la que intenta modificar (" & SuNom & "). Favor de verificar", "Ubicación existente")
                         e.Cancel = True
                         Exit Sub
                     End If
                 Else
+                    If dtR IsNot Nothing Then dtR.Close()
                     deBdD.AddNewEdit()
                     deBdD.AgregaCampo("Ubicacion", SuNom, "'")
                     deBdD.ActualizarRegistro(pblDG.cnnBdD, "v2ee_ubicaciones", "Id = " & laID.ToString)
