@@ -186,6 +186,8 @@ Public Class DashBoard
     For X As Integer = 0 To mBotones.Length - 1
       With mBotones(X)
         .Parent.Controls.Remove(mBotones(X))
+        If .Image IsNot Nothing Then .Image.Dispose()
+        .Dispose()
       End With
     Next
     ' Leaves an empty array, so the next CrearBoton starts again at index 0 and re-reads the logo
@@ -275,6 +277,7 @@ Public Class DashBoard
     ' steps skip.
     blAnchote = Not blAnchote
     objControl = mvForm.Controls(mvNombrePanelPrincipal).Controls(mvNombrePanelMenu)
+    If shAnchoPanelMnu = 0 Then shAnchoPanelMnu = objControl.Width
     If blAnchote = True Then
       intPaso = 20
       intDel = mvIncremento + intPaso
@@ -298,6 +301,7 @@ Public Class DashBoard
   '/// Cierra un formulario en el panel indicado que fungirá como contenedor
   Public Sub QuitarFormulario(ByVal Formulario As Form, ByVal PanelContenedor As Panel)
     'se remueve un formulario del panel
+    Formulario.Hide()
     PanelContenedor.Controls.Remove(Formulario)
   End Sub
 
@@ -377,11 +381,19 @@ Public Class DashBoard
                    CallType.Method, NombreBoton)
       Catch ex As Exception
         MsgBox("Sucedió un error al intentar ejecutar el método «" + Procedimiento + "()», con el objeto «" + _
-               mvObjProcedimientos.name + "»." + vbCrLf + vbCrLf + _
+               NombreObjeto() + "»." + vbCrLf + vbCrLf + _
                "El método, o el objeto, es incorrecto; o tiene errores en el código.", MsgBoxStyle.Critical, "Error detectado")
       End Try
     End If
   End Sub
+
+  Private Function NombreObjeto() As String
+    Try
+      Return CStr(mvObjProcedimientos.name)
+    Catch
+      Return TypeName(mvObjProcedimientos)
+    End Try
+  End Function
 #End Region
 
 End Class

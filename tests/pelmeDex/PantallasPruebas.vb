@@ -55,6 +55,9 @@ Public Class PantallasPruebas
         Assert.Same(contenedor, hijo.Parent)
         db.QuitarFormulario(hijo, contenedor)
         Assert.Empty(contenedor.Controls)
+        ' A form taken out is put back in the panel when it is opened again.
+        db.AbrirFormulario(hijo, Color.White, contenedor)
+        Assert.Same(contenedor, hijo.Parent)
     End Sub
 
     <Fact> Public Sub FlexGridsCeldas()
