@@ -15,8 +15,8 @@ Public Class Cancelado
     Private vPFX As String
     Private vContraseñaPFX As String
     ''' <summary>
-    ''' vError is only assigned on failure, so after a successful call it still holds text from an
-    ''' earlier failed call.
+    ''' vError is cleared at the start of each call and only assigned on failure, so after a
+    ''' successful call it is empty.
     ''' </summary>
     Private vError As String
     Private vFechaCanc As String
@@ -91,6 +91,7 @@ Public Class Cancelado
         ' Clearing the date first means a thrown call leaves FechaCancelacion empty rather than
         ' holding a previous call's date.
         vFechaCanc = Space(0)
+        vError = Space(0)
 
 
         reqCanc.rfcEmisor = vRFCEmisor
