@@ -70,6 +70,7 @@ Public Class Norbevik
             'con la palabra reservada incluya la llave de cierre
             If Right(Cadena, 1) = "}" Then Cadena = Left(Cadena, Cadena.Length - 1) & ","
         End If
+        If Valor IsNot Nothing Then Valor = Valor.Replace("\", "\\").Replace("""", "\""")
         Cadena &= """" & Nombre & """:""" & Valor & """}"
 
         Return Cadena
