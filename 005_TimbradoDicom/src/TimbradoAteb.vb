@@ -78,7 +78,7 @@ Public Class TimbradoAteb
     End Property
     ReadOnly Property Version() As String
         Get
-            Return ExtraerDato(vCFDI, "Version")
+            Return ExtraerDato(Mid(vCFDI, InStr(vCFDI, "?>") + 1), "Version")
         End Get
     End Property
     ReadOnly Property noCertificadoSAT() As String
@@ -131,7 +131,7 @@ Public Class TimbradoAteb
             vCFDI = vWebService.GeneraTimbre(vByXML)
             ' Val reads the leading digits, so a reply without Codigo gives 0 and counts as
             ' success. A code above 32767 overflows CShort and is caught as an error.
-            codigo = CShort(Val(ExtraerDato(vCFDI, "Codigo")))
+            codigo = CShort(Val(ExtraerDato(vCFDI, "Codigo=")))
             If codigo >= 301 Then 'Es error el que haya devuelto
                 vlError = True
                 vError = ExtraerDato(vCFDI, "DescripcionError", True)

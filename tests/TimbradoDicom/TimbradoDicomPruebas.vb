@@ -51,7 +51,10 @@ Public Class TimbradoDicomPruebas
 
     <Fact> Public Sub TimbradoAtebTimbraYLeeElTimbre()
         Dim a As New TimbradoAteb With {.Usuario = "u" & Unico, .Password = "p1"}
-        Assert.True(a.Timbrar(Factura()))
+        ' An address's postal code is not the reply's Codigo, and Version is the document's, not
+        ' the XML declaration's.
+        Assert.True(a.Timbrar(Factura().Replace("<cfdi:Receptor", "<cfdi:Domicilio codigoPostal=""06600""/><cfdi:Receptor")), a.eError)
+        Assert.Equal("3.3", a.Version)
         Assert.Equal(36, a.UUID.Length)
         Assert.Contains(a.UUID, a.CFDI)
         Assert.Equal("00001000000500000861", a.noCertificadoSAT)
