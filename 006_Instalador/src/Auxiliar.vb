@@ -51,6 +51,7 @@ Public Class Auxiliar
                 If myApp.HasExited Then
                     Dim intExitCode As Integer = myApp.ExitCode
                 End If
+                myApp.Dispose()
                 Form1.grbAviso.Visible = False
             Else
                 MsgBox("No fue posible localizar el archivo" & vbNewLine & vbNewLine & ruta, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, "Atención")
