@@ -65,8 +65,9 @@ namespace pelvotia
                     }
                 }
             }
-            catch (Exception)
+            catch (Exception ex)
             {
+                (ex as WebException)?.Response?.Dispose();
                 // Parse errors, connection failures and HTTP error statuses from GetResponse all
                 // lead to exactly one retry.
                 result = this.resend(url, text);
@@ -101,6 +102,7 @@ namespace pelvotia
             }
             catch (Exception ex)
             {
+                (ex as WebException)?.Response?.Dispose();
                 // Joining the exception object adds its full ToString text, including the type and
                 // stack trace, whereas the "ERROR: " form carries only the message.
                 result = string.Concat(new object[] { "Error ", ex });
