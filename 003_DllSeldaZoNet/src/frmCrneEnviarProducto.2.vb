@@ -625,7 +625,9 @@ Public Class frmCrneEnviarProducto
         ' lands in the editor.
         If Tecla <> 13 Then
             dtgDelProd.BeginEdit(True)
-            SendKeys.Send(UCase(Chr(Tecla)))
+            Dim stTecla As String = UCase(Chr(Tecla))
+            If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
+            SendKeys.Send(stTecla)
         End If
     End Sub
 End Class

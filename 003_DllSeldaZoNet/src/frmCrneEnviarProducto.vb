@@ -658,7 +658,9 @@ Public Class frmCrneEnviarProducto
         ' lands in the cell.
         If vTecla <> 13 Then
             dtgDelProd.BeginEdit(True)
-            SendKeys.Send(UCase(Chr(vTecla)))
+            Dim stTecla As String = UCase(Chr(vTecla))
+            If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
+            SendKeys.Send(stTecla)
         End If
     End Sub
     ''' <summary>

@@ -358,7 +358,9 @@ Public Class frmUbicaciones
         If KAsc <> 13 Then
             If elDtG.RowCount > 0 Then
                 IniciarLaEdicion(elDtG)
-                SendKeys.Send(UCase(Chr(KAsc)))
+                Dim stTecla As String = UCase(Chr(KAsc))
+                If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
+                SendKeys.Send(stTecla)
 
             End If
         End If
