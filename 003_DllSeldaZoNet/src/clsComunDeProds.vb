@@ -166,6 +166,11 @@ Public Class clsComunDeProds
         ElseIf elTipo = 2 Then
             cTextoBuscar = cmbTallasText
         End If
+        ' Columns and rows are cleared first, so a Clave that is not found leaves an empty grid
+        ' instead of the earlier columns.
+        dtgReja.Columns.Clear()
+        dtgReja.Rows.Clear()
+        shColIni = 0
         If AbrirConsulta(dtR, "v2ee_colorytalla_lista WHERE Tipo = " & elTipo.ToString & " AND Clave = '" & TextoSQL(cTextoBuscar) & "' LIMIT 1",
                          "Id") Then
             elId = dtR("Id")
@@ -173,10 +178,6 @@ Public Class clsComunDeProds
             Dim stCampos As String = "Ref.Id, Ref.Referencia"
             blMasCols = False
             If elTipo = 1 Then stCampos &= ", MuestraColor"
-            ' Columns and rows are cleared only after the list Clave is found. If it is not found,
-            ' the grid and shColIni keep their earlier state.
-            dtgReja.Columns.Clear()
-            dtgReja.Rows.Clear()
             If AbrirConsulta(dtR, stDesde, stCampos) Then
                 With dtgReja
                     .RowTemplate.Height = 50
@@ -287,6 +288,8 @@ Public Class clsComunDeProds
     Public Sub AlmacenesUbicaciones(Label4 As Label, cmbAlmacenes As ComboBox, cmbPosiciones As ComboBox,
                                     Label5 As Label, btnFiltrar As Button, ByRef IdProducto As Integer, pbProducto As String,
                                     lblTitulo As Label)
+        ' Visible reads False while the form is not shown yet, so what is shown is remembered here.
+        Dim blConAlmacenes As Boolean = False, blConPosiciones As Boolean = False
         AbrirBdD(True)
         If LeeDato("V2EEUbicaciones", "configura") Then
             If LeeDato("V2EEAlmacenes", "configura") Then
@@ -299,10 +302,11 @@ Public Class clsComunDeProds
                 End If
                 cmbAlmacenes.SelectedIndex = 0
                 cmbAlmacenes.Visible = True
+                blConAlmacenes = True
             End If
             If LeeDato("V2EEPosiciones", "configura") Then
                 ' The location list is filled here only when the warehouse list is not shown.
-                If Label4.Visible = False Then
+                If Not blConAlmacenes Then
                     cmbPosiciones.Items.Add("*** Indistinto")
                     If AbrirConsulta(dtR, "v2ee_ubicaciones ORDER BY Ubicacion", "Ubicacion") Then
                         Do While dtR.Read
@@ -313,10 +317,11 @@ Public Class clsComunDeProds
                 End If
                 Label5.Visible = True
                 cmbPosiciones.Visible = True
+                blConPosiciones = True
             End If
         End If
-        ' The filter button appears when either combo is visible.
-        btnFiltrar.Visible = cmbAlmacenes.Visible Or cmbPosiciones.Visible
+        ' The filter button appears when either combo is shown.
+        btnFiltrar.Visible = blConAlmacenes Or blConPosiciones
         ' If the product code is not found, IdProducto keeps its value and the title is unchanged.
         If AbrirConsulta(dtR, "productos WHERE Clave = '" & TextoSQL(pbProducto) & "' LIMIT 1", "Descrip, Id") Then
             IdProducto = dtR("Id")
