@@ -137,6 +137,7 @@ Public Class Timbrado
         ' bytes sent to the service.
         Dim vMemoryStream As MemoryStream = FileToMemory(vXML)
         Dim vRefTimbrado As Int16
+        vError = Space(0)
 
         vRequestTimbradoCFDType = New mx.timbrefiscal.www.RequestTimbradoCFDType
         vRefTimbrado = 0

@@ -114,6 +114,7 @@ Public Class TimbradoAteb
 
         Dim vAuth As New TimbradoDicom.mx.com.timbrado.cfdi.AuthenticationHeader
         Dim vlError As Boolean = False
+        vError = Space(0)
 
         Dim codigo As Int16
         ' A new client is created for each call, so the endpoint always comes from the application

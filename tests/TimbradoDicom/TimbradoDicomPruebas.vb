@@ -64,6 +64,9 @@ Public Class TimbradoDicomPruebas
         a.Password = "p1"
         Assert.False(a.Timbrar("<no-es-xml"))
         Assert.StartsWith("El documento no es XML", a.eError)
+        ' A success after a failure leaves no error text.
+        Assert.True(a.Timbrar(Factura()))
+        Assert.Equal("", a.eError)
     End Sub
 
     <Fact> Public Sub NorbevikVendeYTraspasa()
