@@ -19,7 +19,7 @@ Imports System.Text
 ''' thumbprint, key size and key-usage flags in private fields behind read-only properties.
 ''' Separately, it decrypts a password-protected PKCS#8 RSA key file and signs text with it. Key
 ''' decoding walks the DER bytes by hand: DecodeEncryptedPrivateKeyInfo checks the PBES2, PBKDF2 and
-''' des-EDE3-CBC structure, DecryptPBDK2 derives the Triple DES key and decrypts, and
+''' des-EDE3-CBC structure, DecryptPBKDF2 derives the Triple DES key and decrypts, and
 ''' DecodePrivateKeyInfo and DecodeRSAPrivateKey build the RSA provider, helped by LeeyerDelKey,
 ''' GetIntegerSize and NormalizeInteger. The intended order is AbrirCertificado, then AbrirLlave to
 ''' test the password, then GeneraCadenaOriginal to turn invoice XML into a string, then Sellar to
@@ -245,36 +245,32 @@ Public Class CertificadosCSD
 
             ' Counts the values ObtenDato has extracted; the loop stops once two are found, so
             ' later CN or OID parts are ignored.
-            Dim rows As Byte = 0
+            Dim byDatos As Byte = 0
             For Each Parte In vPartes
                 Parte = Trim$(Parte.ToString)
                 If Left$(Parte.ToString, 3).ToLower = "CN=".ToLower Then
-                    mvContribuyente = ObtenDato(Parte.ToString, rows)
+                    mvContribuyente = ObtenDato(Parte.ToString, byDatos)
                 ElseIf Left$(Parte.ToString, 3).ToLower = "OID".ToLower Then
                     ' Keeps the first OID value. In VB, a string compared "= Nothing" is also True
                     ' when empty, so an empty value can be replaced by a later OID part.
                     If mvRFC = Nothing Then
-                        mvRFC = ObtenDato(Parte.ToString, rows)
+                        mvRFC = ObtenDato(Parte.ToString, byDatos)
                     End If
                 End If
-                If rows = 2 Then Exit For
+                If byDatos = 2 Then Exit For
             Next
 
-            Dim objKeyUsage As New X509KeyUsageExtension
-
-            For Each extension0 As X509Extension In mvObjCert.Extensions
+            For Each extension As X509Extension In mvObjCert.Extensions
                 ' Matches the key-usage extension by its type, which does not depend on the
                 ' display language.
-                If TypeOf extension0 Is X509KeyUsageExtension Then
-                    Dim objKeyUsage0 As X509KeyUsageExtension = CType(extension0, X509KeyUsageExtension)
+                If TypeOf extension Is X509KeyUsageExtension Then
+                    Dim objKeyUsage As X509KeyUsageExtension = CType(extension, X509KeyUsageExtension)
                     ' CInt gives the combined integer value of the flags; EsFiel is True only when
                     ' that total is exactly 216, so any extra or missing flag makes it False.
-                    mvUsoClave = CInt(objKeyUsage0.KeyUsages)
+                    mvUsoClave = CInt(objKeyUsage.KeyUsages)
                     mvEsFIEL = (mvUsoClave = 216)
                 End If
             Next
-
-            objKeyUsage = Nothing
 
         Catch ex0 As Exception
             mvTextoError = ex0.Message
@@ -352,7 +348,7 @@ Public Class CertificadosCSD
         Dim OIDdesEDE3CBC As Byte() = New Byte() {&H6, &H8, &H2A, &H86, &H48, &H86,
                                                  &HF7, &HD, &H3, &H7}    'OID for des-EDE3-CBC
 
-        Dim option2 As Byte() = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0,
+        Dim encryptionOID As Byte() = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0,
                                             &H0, &H0, &H0, &H0, &H0}
 
         Dim seq As Byte() = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0,
@@ -363,7 +359,7 @@ Public Class CertificadosCSD
         Dim IV() As Byte
         Dim Cipher() As Byte
         Dim pkcs8() As Byte
-        Dim pbe0, option3 As Integer
+        Dim cipherLength, iterations As Integer
         Dim binr As New BinaryReader(New MemoryStream(encpkcs8))
         Dim flbytes As Integer = CInt(binr.BaseStream.Length)
         Dim bt As Byte = 0
@@ -376,7 +372,7 @@ Public Class CertificadosCSD
             LeeyerDelKey(binr)
 
 
-            'get the pkcs#5 PBE2 Oid from the SEQUENCE
+            'get the pkcs#5 PBES2 Oid from the SEQUENCE
             seq = binr.ReadBytes(11)
             ' The eleven bytes read are the OID tag, its length byte and nine content bytes,
             ' compared whole with the table above.
@@ -421,10 +417,10 @@ Public Class CertificadosCSD
             ' The iteration count is one byte or two big-endian bytes, e.g. 02 08 00 gives 8*256+0
             ' = 2048; any other size returns Nothing.
             If IterationCount_size = &H1 Then
-                option3 = binr.ReadByte()
+                iterations = binr.ReadByte()
             Else
                 If IterationCount_size = &H2 Then
-                    option3 = 256 * binr.ReadByte() + binr.ReadByte()
+                    iterations = 256 * binr.ReadByte() + binr.ReadByte()
                 Else
                     Return Nothing
                 End If
@@ -435,9 +431,9 @@ Public Class CertificadosCSD
             LeeyerDelKey(binr)
 
             ' get next Oid
-            option2 = binr.ReadBytes(10)
+            encryptionOID = binr.ReadBytes(10)
 
-            If Not CompareBytearrays(option2, OIDdesEDE3CBC) Then
+            If Not CompareBytearrays(encryptionOID, OIDdesEDE3CBC) Then
                 Return Nothing
             End If
 
@@ -462,17 +458,17 @@ Public Class CertificadosCSD
             ' as 60 means 96.
             bt = binr.ReadByte()     ' If its 0x81 or 0x82, read more bytes to get the length of the encrypted key; otherwise this value is the length
             If bt = &H81 Then
-                pbe0 = binr.ReadByte()
+                cipherLength = binr.ReadByte()
             ElseIf bt = &H82 Then
-                pbe0 = 256 * binr.ReadByte() + binr.ReadByte()
+                cipherLength = 256 * binr.ReadByte() + binr.ReadByte()
             Else
-                pbe0 = bt
+                cipherLength = bt
             End If
 
-            Cipher = binr.ReadBytes(pbe0)  'now get the encrypted key value
+            Cipher = binr.ReadBytes(cipherLength)  'now get the encrypted key value
             ' A wrong password usually surfaces here as Nothing, because decryption throws inside
-            ' DecryptPBDK2.
-            pkcs8 = DecryptPBDK2(Cipher, salt, IV, securePassword, option3)
+            ' DecryptPBKDF2.
+            pkcs8 = DecryptPBKDF2(Cipher, salt, IV, securePassword, iterations)
             If IsNothing(pkcs8) Then
                 Return Nothing
             End If
@@ -653,7 +649,7 @@ Public Class CertificadosCSD
     ''' salt and iteration count, then decrypts edata in the default CBC mode with the given IV;
     ''' returns Nothing if anything throws.
     ''' </summary>
-    Private Function DecryptPBDK2(ByVal edata() As Byte, ByVal salt() As Byte, ByVal IV() As Byte, ByVal secpswd As SecureString, ByVal iterations As Integer) As Byte()
+    Private Function DecryptPBKDF2(ByVal edata() As Byte, ByVal salt() As Byte, ByVal IV() As Byte, ByVal secpswd As SecureString, ByVal iterations As Integer) As Byte()
         Dim unmanagedPswd As IntPtr = IntPtr.Zero
         Dim psbytes(secpswd.Length) As Byte
 
@@ -740,12 +736,12 @@ Public Class CertificadosCSD
     ''' Nothing and leaves the count unchanged. E.g. "CN=ABC" gives "ABC".
     ''' </summary>
     Private Function ObtenDato(ByVal deOnde As String, ByRef byCuantos As Byte) As String
-        Dim latitos As Short = InStr(deOnde, "=")
+        Dim shPosIgual As Short = InStr(deOnde, "=")
         Dim dato As String = Nothing
 
 
-        If latitos > 0 Then
-            dato = Mid$(deOnde, latitos + 1)
+        If shPosIgual > 0 Then
+            dato = Mid$(deOnde, shPosIgual + 1)
             byCuantos += 1
         End If
 
@@ -784,14 +780,14 @@ Public Class CertificadosCSD
             End Select
         Next
 
-        ' lio is raised both here and by Next, so Substring sees 2, 4, 6 and so on, and the last
-        ' character of each prefix is the digit at index lio-1. With one digit, Nothing is
+        ' inLargo is raised both here and by Next, so Substring sees 2, 4, 6 and so on, and the last
+        ' character of each prefix is the digit at index inLargo-1. With one digit, Nothing is
         ' returned; with none, laCadena is Nothing and Length throws, which AbrirCertificado
         ' catches.
-        For lio As Integer = 1 To laCadena.Length - 1
-            lio += 1
-            Dim goma As String = laCadena.Substring(0, lio)
-            laOtraCadena &= goma.Substring(goma.Length - 1, 1)
+        For inLargo As Integer = 1 To laCadena.Length - 1
+            inLargo += 1
+            Dim stPrefijo As String = laCadena.Substring(0, inLargo)
+            laOtraCadena &= stPrefijo.Substring(stPrefijo.Length - 1, 1)
         Next
 
         Return laOtraCadena
@@ -802,12 +798,12 @@ Public Class CertificadosCSD
     ''' the output, while lone LF characters stay. There is no Try, so errors throw to the caller.
     ''' </summary>
     Function GeneraCadenaOriginal(ByVal elXML As String, ByVal elXSLT As String) As String
-        Dim transformador0 As New XmlDocument()
+        Dim docXSLT As New XmlDocument()
         Dim docPadre As New XmlDocument()
         ' With no resolver, loading the invoice XML fetches no external resources such as a DTD.
         docPadre.XmlResolver = Nothing
         docPadre.Load(elXML)
-        transformador0.Load(elXSLT)
+        docXSLT.Load(elXSLT)
 
         Dim transformador As New System.Xml.Xsl.XslCompiledTransform()
 
@@ -816,12 +812,12 @@ Public Class CertificadosCSD
         Dim settings As New System.Xml.Xsl.XsltSettings(True, True)
         Dim resolver As New System.Xml.XmlUrlResolver()
 
-        transformador.Load(transformador0, settings, resolver)
+        transformador.Load(docXSLT, settings, resolver)
 
-        Dim resultadoXLST As New StringWriter()
-        transformador.Transform(docPadre, Nothing, resultadoXLST)
+        Dim resultadoXSLT As New StringWriter()
+        transformador.Transform(docPadre, Nothing, resultadoXSLT)
 
-        Return resultadoXLST.ToString.Replace(vbCrLf, Nothing)
+        Return resultadoXSLT.ToString.Replace(vbCrLf, Nothing)
     End Function
 
     ''' <summary>
@@ -834,7 +830,7 @@ Public Class CertificadosCSD
 
         Dim lObjByteKey As Byte() = File.ReadAllBytes(ArchivoClavePrivada)
 
-        Dim hashValue As Byte()
+        Dim firma As Byte()
 
         Dim secPassword As New SecureString
 
@@ -861,8 +857,8 @@ Public Class CertificadosCSD
         Dim Resp As String = Nothing
 
         Try
-            hashValue = rsaObjPriv.SignData(System.Text.Encoding.UTF8.GetBytes(CadenaOriginal), sha256Obj)
-            Resp = Convert.ToBase64String(hashValue)
+            firma = rsaObjPriv.SignData(System.Text.Encoding.UTF8.GetBytes(CadenaOriginal), sha256Obj)
+            Resp = Convert.ToBase64String(firma)
         Catch ex As Exception
             mvError = True
             mvTextoError = ex.Message
