@@ -71,15 +71,15 @@ Public Class GestoPago
         End If
     End Sub
     Private Sub AgregarParametro(ByVal stEtiqueta As String, ByVal stValor As String)
-        Dim vinicio As String
+        Dim stSeparador As String
         ' The first parameter goes right after "?" and the rest are joined with "&". IniciaCliente
         ' must run first so that prURI ends in "?".
         If Microsoft.VisualBasic.Right(prURI, 1) = "?" Then
-            vinicio = Microsoft.VisualBasic.Space(0)
+            stSeparador = Microsoft.VisualBasic.Space(0)
         Else
-            vinicio = "&"
+            stSeparador = "&"
         End If
-        prURI = prURI + vinicio + stEtiqueta + "=" + stValor
+        prURI = prURI + stSeparador + stEtiqueta + "=" + stValor
     End Sub
     '==========================================================
     Private Sub ComunAbonarConfirmar()

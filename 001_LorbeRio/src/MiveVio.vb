@@ -485,7 +485,7 @@ Public Class MiveVio
     ByRef Iniciales As String, _
     ByRef Tarjeta As String) As Boolean
 
-        Dim lError As Boolean = False
+        Dim blEncontrado As Boolean = False
         TextoError = Nothing
 
         ' The date is read in the current culture and sent as yyyy-MM-dd, e.g. 1980-03-15. An
@@ -515,7 +515,7 @@ Public Class MiveVio
             ' True is returned only when exactly one member matches. Iniciales and Tarjeta are
             ' left unchanged otherwise, and mvHuboError is never set here.
             If objSBT.cuantos = 1 Then
-                lError = True
+                blEncontrado = True
                 Iniciales = objSBT.Telefonos(0).Iniciales.ToString
                 Tarjeta = objSBT.Telefonos(0).membresia.ToString
             Else
@@ -523,7 +523,7 @@ Public Class MiveVio
             End If
         End If
 
-        Return lError
+        Return blEncontrado
     End Function
 
     Public Function UpdatePatient(ByVal Tarjeta As String, _
@@ -592,14 +592,14 @@ Public Class MiveVio
             Req.Nombre = Nombre
 
             'Verifica que el sexo sólo sea M o F
-            Estado_Civil = Microsoft.VisualBasic.Left(Sexo, 1).ToUpper
-            If Estado_Civil.Length = 0 OrElse InStr(1, "MF", Estado_Civil, CompareMethod.Text) = 0 Then
+            Dim stSexo As String = Microsoft.VisualBasic.Left(Sexo, 1).ToUpper
+            If stSexo.Length = 0 OrElse InStr(1, "MF", stSexo, CompareMethod.Text) = 0 Then
                 mvHuboError = True
                 mvMensajeError = "Campo para género incorrecto"
             End If
 
             If Not mvHuboError Then
-                Req.Sexo = Estado_Civil
+                Req.Sexo = stSexo
                 Req.Telefono = Telefono
                 Res = objCS.UpdatePatient(mvSesion, Req)
 

@@ -34,7 +34,7 @@ Public Class PZcolectorWS
     ''' </summary>
     Private Function AgregarActualizarProductos(IdDispositivo As String, clnProds As Object, blAgregar As Boolean) As String
         Dim Pos As Long
-        Dim numProd As String, IdProd As String, IdCveProd As String, IdClvAlt As String
+        Dim numProd As String, NombreProd As String, IdCveProd As String, IdClvAlt As String
         Dim CadenaJSON As String,
             Arreglo As String()
         Dim ElCosto As String, ClvProd As String
@@ -47,12 +47,12 @@ Public Class PZcolectorWS
                 ' An item with fewer fields than the branch reads raises IndexOutOfRangeException.
                 Arreglo = Split(clnProds(Pos), ChrW(160))
                 numProd = Arreglo(0)
-                IdProd = Arreglo(1)
+                NombreProd = Arreglo(1)
                 ClvProd = Arreglo(2)
                 ElCosto = Arreglo(3)
                 If blAgregar Then
                     IdClvAlt = Arreglo(4)
-                    CadenaJSON = CadenaJSON & "{""identificador"":""" & numProd & """,""nombre"":""" & IdProd & """,""clave"":""" & ClvProd & ""","
+                    CadenaJSON = CadenaJSON & "{""identificador"":""" & numProd & """,""nombre"":""" & NombreProd & """,""clave"":""" & ClvProd & ""","
                     ' VB compares a string with Nothing as with "", so an empty alternate key
                     ' omits claves_alternas.
                     If IdClvAlt <> Nothing Then CadenaJSON = CadenaJSON & """claves_alternas"":""" & IdClvAlt & ""","
@@ -62,7 +62,7 @@ Public Class PZcolectorWS
                 Else
                     IdCveProd = Arreglo(5)
                     IdClvAlt = Arreglo(4)
-                    CadenaJSON = CadenaJSON & "{""id"":" & IdCveProd & ",""identificador"":""" & numProd & """,""nombre"":""" & IdProd & """,""clave"":""" & ClvProd & ""","
+                    CadenaJSON = CadenaJSON & "{""id"":" & IdCveProd & ",""identificador"":""" & numProd & """,""nombre"":""" & NombreProd & """,""clave"":""" & ClvProd & ""","
                     If IdClvAlt <> Nothing Then CadenaJSON = CadenaJSON & """claves_alternas"":""" & IdClvAlt & ""","
                     CadenaJSON = CadenaJSON & """costo"":" & ElCosto & "}"
                 End If
@@ -525,7 +525,7 @@ Public Class PZcolectorWS
     ''' </summary>
     Private Async Function AgregarActualizarProductosBodyAsync(IdDispositivo As String, clnProds As Object, blAgregar As Boolean) As Task(Of String)
         Dim Pos As Long
-        Dim numProd As String, IdProd As String, IdCveProd As String, IdClvAlt As String
+        Dim numProd As String, NombreProd As String, IdCveProd As String, IdClvAlt As String
         Dim Arreglo As String()
         Dim ElCosto As String, ClvProd As String
         Dim Retorno As String
@@ -540,18 +540,18 @@ Public Class PZcolectorWS
             For Pos = 1 To .Count
                 Arreglo = Split(clnProds(Pos), ChrW(160))
                 numProd = Arreglo(0)
-                IdProd = Arreglo(1)
+                NombreProd = Arreglo(1)
                 ClvProd = Arreglo(2)
                 ElCosto = Arreglo(3)
                 If blAgregar Then
                     IdClvAlt = Arreglo(4)
-                    body = body & "{""identificador"":""" & numProd & """,""nombre"":""" & IdProd & """,""clave"":""" & ClvProd & ""","
+                    body = body & "{""identificador"":""" & numProd & """,""nombre"":""" & NombreProd & """,""clave"":""" & ClvProd & ""","
                     If IdClvAlt <> Nothing Then body = body & """claves_alternas"":""" & IdClvAlt & ""","
                     body = body & """costo"":" & ElCosto & "}"
                 Else
                     IdCveProd = Arreglo(5)
                     IdClvAlt = Arreglo(4)
-                    body = body & "{""id"":" & IdCveProd & ",""identificador"":""" & numProd & """,""nombre"":""" & IdProd & """,""clave"":""" & ClvProd & ""","
+                    body = body & "{""id"":" & IdCveProd & ",""identificador"":""" & numProd & """,""nombre"":""" & NombreProd & """,""clave"":""" & ClvProd & ""","
                     If IdClvAlt <> Nothing Then body = body & """claves_alternas"":""" & IdClvAlt & ""","
                     body = body & """costo"":" & ElCosto & "}"
                 End If

@@ -30,7 +30,7 @@ Public Class ProsePago
         Dim bResultado As Boolean = False
         ' The boundary is built from the current tick count in hex, so each request gets its own
         ' separator. The JSON text must not contain it.
-        Dim jsons = "---------------------------" & DateTime.Now.Ticks.ToString("x")
+        Dim stLimite = "---------------------------" & DateTime.Now.Ticks.ToString("x")
         Dim sb = New StringBuilder()
         Dim request As HttpWebRequest
         Dim responseData As String
@@ -40,23 +40,23 @@ Public Class ProsePago
 
         '' ' Preparamos el cuerpo HTTP
 
-        sb.AppendLine("--" + jsons)
+        sb.AppendLine("--" + stLimite)
         ' The extra vbCrLf plus AppendLine's own newline gives the blank line that ends the part
         ' headers.
         sb.AppendLine("Content-Disposition: form-data; name=""url""" & vbCrLf)
         sb.AppendLine(json)
 
-        sb.AppendLine("--" + jsons)
+        sb.AppendLine("--" + stLimite)
         sb.AppendLine("Content-Disposition: form-data; name=""api""" & vbCrLf)
         sb.AppendLine("prosepago")
 
-        sb.AppendLine("--" + jsons + "--")
+        sb.AppendLine("--" + stLimite + "--")
 
         '' Establecemos los datos de la petición
         Try
             request = CType(WebRequest.Create("http://localhost:8888"), HttpWebRequest)
             request.Method = "POST"
-            request.ContentType = "multipart/form-data; boundary=" + jsons
+            request.ContentType = "multipart/form-data; boundary=" + stLimite
             ' Counted in UTF-8 bytes to match the bytes written below. A character count would be
             ' wrong with accented text.
             request.ContentLength = Encoding.UTF8.GetByteCount(sb.ToString())
@@ -91,15 +91,15 @@ Public Class ProsePago
                     ' Comprobamos si ha habido respuesta
                     If resp("Result") = True Then
                         Dim data As Dictionary(Of String, Object) = CType(resp("Data"), Dictionary(Of String, Object))
-                        Dim endatos = CType(data("estatus"), Integer)
+                        Dim inEstatus = CType(data("estatus"), Integer)
                         ' Only estatus 2 with resultoperacion "200" returns True. estatus 1 is a
                         ' denial with its cause. Any other estatus returns False with no message.
                         If CStr(data("resultoperacion")) = "200" Then
-                            If endatos = 2 Then
+                            If inEstatus = 2 Then
                                 bResultado = True
                                 ' TextoError is set even on success.
                                 mvMensajeError = "Estatus 2"
-                            ElseIf endatos = 1 Then
+                            ElseIf inEstatus = 1 Then
                                 Dim causaDenegada As [String] = CStr(data("causaDenegada"))
 
                                 bResultado = False
