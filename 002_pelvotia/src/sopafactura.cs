@@ -24,14 +24,13 @@ namespace pelvotia
             // LoadXml without escaping.
             string datos = "<![CDATA[?re=" + re + "&rr=" + rr + "&tt=" + tt + "&id=" + id + "]]>";
             string url = Properties.Settings.Default.ConsultaCFDIService;
-            StringBuilder text = new StringBuilder();
-            text.Append("<soapenv:Envelope xmlns:soapenv=\"http://schemas.xmlsoap.org/soap/envelope/\" xmlns:tem=\"http://tempuri.org/\">\r\n    <soapenv:Header/><soapenv:Body><tem:Consulta><tem:expresionImpresa>").Append(datos).Append("</tem:expresionImpresa></tem:Consulta></soapenv:Body></soapenv:Envelope>");
-            string text2 = text.ToString();
+            StringBuilder sobre = new StringBuilder();
+            sobre.Append("<soapenv:Envelope xmlns:soapenv=\"http://schemas.xmlsoap.org/soap/envelope/\" xmlns:tem=\"http://tempuri.org/\">\r\n    <soapenv:Header/><soapenv:Body><tem:Consulta><tem:expresionImpresa>").Append(datos).Append("</tem:expresionImpresa></tem:Consulta></soapenv:Body></soapenv:Envelope>");
             try
             {
                 // Callers get either the reply XML or a string beginning "ERROR: " or "Error ", so
                 // they must check the prefix.
-                response = PostSOAPRequestAsync(url, text2);
+                response = PostSOAPRequestAsync(url, sobre.ToString());
             }
             catch (Exception ex)
             {

@@ -122,7 +122,7 @@ Public Class Cancelado
                 vCode = respCanc.Result.Message(0).code
                 ' A code of 1205 returns 1205, while a code outside the Short range throws
                 ' OverflowException, which the Catch turns into -1.
-                intReturn = CShort(vCode.ToString)
+                intReturn = CShort(vCode)
                 vError = respCanc.Result.Message(0).message
             End If
 

@@ -195,7 +195,7 @@ Public Class Norbevik
 
         Dim vrResultado As String = Space(0)
         Dim vrFicheroTexto As StreamWriter
-        Dim vrTextoResultado As String
+        Dim vrRutaArchivo As String
 
         If blDesdePZ Then Comun()
 
@@ -210,8 +210,8 @@ Public Class Norbevik
         ' The log is overwritten on each call and holds four lines: the result, the transaction,
         ' then FolioOperador and Motivo as they stand after the call. Any I/O error here
         ' propagates to the caller.
-        vrTextoResultado = vrRutaPZ & "taResultadoConsulta.log"
-        vrFicheroTexto = New StreamWriter(vrTextoResultado, False)
+        vrRutaArchivo = vrRutaPZ & "taResultadoConsulta.log"
+        vrFicheroTexto = New StreamWriter(vrRutaArchivo, False)
         vrFicheroTexto.Write(vrResultado & vbNewLine &
                              vrTransaccion & vbNewLine &
                              vrFolioOperador & vbNewLine &
@@ -247,28 +247,23 @@ Public Class Norbevik
         Dim vrResultado As String = Space(0) 'Este es el valor que se devolverá
         Dim vrFicheroTexto As StreamWriter 'se va a generar un archivo de texto
 
-        '==== Respaldo de la versión anterior en caso de que no sea funcional
-        Dim vrValor3403 As String '05/03/2018 
-        '================================================================
-
         Comun()
 
         ' Basic path: a single Univ.ext_venta call whose reply is returned as is. It writes no
         ' log, leaves vrTransaccion unchanged and lets exceptions propagate.
         If vrUsarVentaBasico Then
-            vrValor3403 = Univ.ext_venta(vrInstancia, prEntidad, prUsuario, vrNodo, vrDestino, vrMonto, vrOperadora, vrFolioOperador, vrMotivo)
-            vrResultado = vrValor3403
+            vrResultado = Univ.ext_venta(vrInstancia, prEntidad, prUsuario, vrNodo, vrDestino, vrMonto, vrOperadora, vrFolioOperador, vrMotivo)
         Else
             ' Esto es lo que funcionó entre el 01-03-2018 al 26-ago-2018
 
-            Dim vrError As String = "010"
+            Dim vrProducto As String = "010"
             Dim vrRutaArchivo As String
 
             ' Builds the id from EXT, the fixed text 010, a 14-digit local timestamp and the
             ' destination number. With a 10-digit destination that is 3+3+14+10 = 30 characters,
             ' the minimum the Transaccion setter expects. Assigning the field directly skips that
             ' setter's check.
-            vrTransaccion = "EXT" & vrError & Format(Now, "yyyyMMddHHmmss") & vrDestino
+            vrTransaccion = "EXT" & vrProducto & Format(Now, "yyyyMMddHHmmss") & vrDestino
 
             Try
                 vrResultado = Avanz.venta_solicitar(vrInstancia, prEntidad, prUsuario, vrTransaccion, vrNodo, vrDestino, vrMonto, vrOperadora)

@@ -136,11 +136,11 @@ Public Class Timbrado
         ' vXML is handed to FileToMemory, and the stream's whole content becomes the document
         ' bytes sent to the service.
         Dim vMemoryStream As MemoryStream = FileToMemory(vXML)
-        Dim vRefTimbrado As Int16
+        Dim vResultado As Int16
         vError = Space(0)
 
         vRequestTimbradoCFDType = New mx.timbrefiscal.www.RequestTimbradoCFDType
-        vRefTimbrado = 0
+        vResultado = 0
         vRequestTimbradoCFDType.InfoBasica = New mx.timbrefiscal.www.InfoBasicaType
         vRequestTimbradoCFDType.InfoBasica.RfcEmisor = vRFCEmisor
         vRequestTimbradoCFDType.InfoBasica.RfcReceptor = vRFCReceptor
@@ -171,11 +171,11 @@ Public Class Timbrado
         Catch ex As Exception
             ' Any exception from the service, including a SOAP fault, is caught here; -1 tells the
             ' caller to read eError.
-            vRefTimbrado = -1
+            vResultado = -1
             vError = ex.ToString
         End Try
 
-        Return vRefTimbrado
+        Return vResultado
     End Function
 #End Region
 End Class

@@ -5,7 +5,7 @@ Public Class Auxiliar
     ''' finish, then deletes it. laUdeDD must end with a backslash, e.g. "C:\" gives
     ''' "C:\MiBatimovil1.bat".
     ''' </summary>
-    Private Sub CrearBato(ByVal elComando As String, ByVal laUdeDD As String, ByVal byNum As Byte)
+    Private Sub CrearBat(ByVal elComando As String, ByVal laUdeDD As String, ByVal byNum As Byte)
         Dim intFicheroSalida As Short = FreeFile()
         Dim elArchiBat As String = laUdeDD & "MiBatimovil" & byNum.ToString & ".bat"
         FileOpen(intFicheroSalida, elArchiBat, OpenMode.Output, OpenAccess.Write)
@@ -44,13 +44,9 @@ Public Class Auxiliar
                 Form1.grbAviso.Visible = True
                 Dim myApp As Process
                 myApp = Process.Start(ruta, parametro)
-                Dim intID As Integer = myApp.Id
                 ' Blocks until the launched program exits, so installers run strictly one after
                 ' another.
                 myApp.WaitForExit()
-                If myApp.HasExited Then
-                    Dim intExitCode As Integer = myApp.ExitCode
-                End If
                 myApp.Dispose()
                 Form1.grbAviso.Visible = False
             Else
@@ -74,18 +70,18 @@ Public Class Auxiliar
               True)
         ' The service must exist first, so these run only after the instance configuration has
         ' finished.
-        CrearBato("net start " & strServiceName, laUdeDD, 1)
-        CrearBato("sc config " & strServiceName & " start=auto", laUdeDD, 2)
+        CrearBat("net start " & strServiceName, laUdeDD, 1)
+        CrearBat("sc config " & strServiceName & " start=auto", laUdeDD, 2)
         ' Restarts the service 60000 ms after each of the first three failures, and resets the
         ' failure count after 86400 s (one day).
-        CrearBato("sc failure " & strServiceName & " actions=restart/60000/restart/60000/restart/60000 reset=86400", laUdeDD, 2)
+        CrearBat("sc failure " & strServiceName & " actions=restart/60000/restart/60000/restart/60000 reset=86400", laUdeDD, 2)
         Form1.grbAviso.Visible = False
     End Function
 
-    Public Function DameTexto(ByVal byTexto As Byte, ByVal elPiturBotz As PictureBox) As String
+    Public Function DameTexto(ByVal byTexto As Byte, ByVal elPictureBox As PictureBox) As String
         Dim strElTexto1 As String = Nothing
         ' Lines the explanation label up with the hovered picture.
-        Form1.lblExplica.Top = elPiturBotz.Top
+        Form1.lblExplica.Top = elPictureBox.Top
         Select Case byTexto
             Case 1
                 TextoIni1y2(strElTexto1)
