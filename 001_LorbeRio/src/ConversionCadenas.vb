@@ -17,8 +17,6 @@ Public Class ConversionCadenas
     End Function
 
     Function UUID() As String
-        Dim objGUID As New System.Guid
-        objGUID = Guid.NewGuid
-        Return objGUID.ToString
+        Return Guid.NewGuid.ToString
     End Function
 End Class

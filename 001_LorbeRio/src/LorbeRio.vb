@@ -2,9 +2,7 @@ Public Class LorbeRio
     Public ReadOnly Property Version As String
         Get
             ' The version is a fixed string set here and is not read from the assembly.
-            Dim lnVer As String = "53"
-
-            Return lnVer
+            Return "53"
         End Get
     End Property
 

@@ -428,10 +428,8 @@ Public Class MiveVio
         ' Always returns a Collection, empty when there are no details. The error fields are not
         ' touched. The VB Collection is indexed from 1.
         If ResGetStatement.HayDetalles Then
-            Dim NuevoDetalle As New DetalleCompras
             For Each vDetalle In ResGetStatement.Detalles
-                NuevoDetalle = vDetalle
-                NuevaColeccion.Add(NuevoDetalle)
+                NuevaColeccion.Add(vDetalle)
             Next
         End If
 

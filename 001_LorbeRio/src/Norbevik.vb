@@ -209,13 +209,11 @@ Public Class Norbevik
     Public Function Saldo() As Single
         Comun()
         ' There is no Try here, so service exceptions reach the caller.
-        Dim Tmp As Single = Univ.consultar_saldo(vrInstancia, prEntidad, prUsuario, vrBolsa, vrNodo)
-        Return Tmp
+        Return Univ.consultar_saldo(vrInstancia, prEntidad, prUsuario, vrBolsa, vrNodo)
     End Function
     Public Function Traspaso() As String
         Comun()
-        Dim stR As String = Univ.ext_traspaso(vrInstancia, prEntidad, prUsuario, vrNodo, vrDestino, vrMonto, vrBolsa, vrIntentos, vrMotivo)
-        Return stR
+        Return Univ.ext_traspaso(vrInstancia, prEntidad, prUsuario, vrNodo, vrDestino, vrMonto, vrBolsa, vrIntentos, vrMotivo)
     End Function
     Public Function Venta() As String
         Dim stR As String = Space(0)

@@ -122,8 +122,7 @@ Public Class ProsePago
                 ' With no response, e.g. on a timeout, err.Response is Nothing and the inner catch
                 ' stores that exception's message instead.
                 Using reader As New IO.StreamReader(err.Response.GetResponseStream())
-                    Dim r = reader.ReadToEnd()
-                    mvMensajeError = r
+                    mvMensajeError = reader.ReadToEnd()
                 End Using
             Catch ex As Exception
                 bResultado = False

@@ -36,12 +36,10 @@ Public Class ZalbeTix
     ''' network or HTTP error is thrown to the caller here rather than turned into a status code.
     ''' </summary>
     Private Sub EnviarArchivo(stArchivo As String)
-        Dim stRes As String
         Dim wc As New WebClient
         Dim lyRes() As Byte
         lyRes = wc.UploadFile(mvURL & "upload_file.php", stArchivo)
-        stRes = Encoding.UTF8.GetString(lyRes)
-        mvCodigoRespuesta = stRes
+        mvCodigoRespuesta = Encoding.UTF8.GetString(lyRes)
     End Sub
 
     ''' <summary>
@@ -149,12 +147,6 @@ Public Class ZalbeTix
         ExtPostStatus = HttpStatusCode.ExpectationFailed
         ' The RFC is sent as given, without escaping, so it must not contain "&", "=" or "+".
         ExtPostResponse = PostResponse(mvURL + "api.php", "action=updatestatuscliente&rfc=" & RFC, ExtPostStatus)
-        If ExtPostResponse IsNot Nothing Then
-
-            Dim RespuestaPost As String
-            RespuestaPost = Encoding.UTF8.GetString(ExtPostResponse)
-
-        End If
         mvCodigoRespuesta = ExtPostStatus
     End Sub
 
@@ -172,12 +164,6 @@ Public Class ZalbeTix
 
         ExtPostStatus = HttpStatusCode.ExpectationFailed
         ExtPostResponse = PostResponse(mvURL + "api.php", "action=addclient" & cadena, ExtPostStatus)
-        If ExtPostResponse IsNot Nothing Then
-
-            Dim RespuestaPost As String
-            RespuestaPost = Encoding.UTF8.GetString(ExtPostResponse)
-
-        End If
         mvCodigoRespuesta = ExtPostStatus
     End Sub
 
@@ -204,12 +190,6 @@ Public Class ZalbeTix
         ' always sent as "1234.5".
         stCadena &= "&id_request=" & lnIdSolicitud & "&cantidad=" & dbTotal.ToString(CultureInfo.InvariantCulture) & "&no_factura=" & stSerieYfactura & "&factura_pdf=" & stNombrePDF & "&factura_xml=" & stNombreXML
         ExtPostResponse = PostResponse(mvURL + "api.php", stCadena, ExtPostStatus)
-        If ExtPostResponse IsNot Nothing Then
-
-            Dim RespuestaPost As String
-            RespuestaPost = Encoding.UTF8.GetString(ExtPostResponse)
-
-        End If
         mvCodigoRespuesta = ExtPostStatus
     End Sub
 
@@ -264,12 +244,6 @@ Public Class ZalbeTix
 
         ExtPostStatus = HttpStatusCode.ExpectationFailed
         ExtPostResponse = PostResponse(mvURL + "api.php", "action=updatestatus&id_request=" & lnIdSolicitud & "&status=" & byEstatus, ExtPostStatus)
-        If ExtPostResponse IsNot Nothing Then
-
-            Dim RespuestaPost As String
-            RespuestaPost = Encoding.UTF8.GetString(ExtPostResponse)
-
-        End If
 
         mvCodigoRespuesta = ExtPostStatus
     End Sub
