@@ -102,7 +102,7 @@ Public Class EdicionDataGrid
         Dim shInd As Short
         'buscar plantilla de la columna
         'si se esta usando backspace, entonces
-        If Asc(stCaracter) <> 8 Then
+        If Asc(stCaracter) <> Keys.Back Then
             'buscar el indice de la colmna
             shInd = BuscaIndiceColumna(xFlex.Col())
             'si no se ha definido la plantilla, colocará la que tiene el dataGrid

@@ -294,11 +294,11 @@ Module Principal
 
             ' A lone LF is turned into CRLF only when the text has no CRLF at all; text that mixes
             ' the two is left as it is. For example, "A" LF "B" becomes "A" CRLF "B".
-            If InStr(stTexto, Chr(10)) > 0 Then
-                If InStr(stTexto, vbCrLf) = 0 Then stTexto = Replace(stTexto, Chr(10), vbCrLf)
+            If InStr(stTexto, vbLf) > 0 Then
+                If InStr(stTexto, vbCrLf) = 0 Then stTexto = Replace(stTexto, vbLf, vbCrLf)
             Else
                 ' The same rule applies to text that uses only CR.
-                If InStr(stTexto, Chr(13)) > 0 Then If InStr(stTexto, vbCrLf) = 0 Then stTexto = Replace(stTexto, Chr(13), vbCrLf)
+                If InStr(stTexto, vbCr) > 0 Then If InStr(stTexto, vbCrLf) = 0 Then stTexto = Replace(stTexto, vbCr, vbCrLf)
             End If
         End If
 

@@ -55,14 +55,14 @@ Public Class clsEditarDelProd
 
     End Sub
     ''' <summary>
-    ''' Key codes: 45 is Insert, 46 Delete, 13 Enter and 27 Escape, which does nothing. Editado is
+    ''' Insert, Delete and Enter are handled; Escape does nothing. Editado is
     ''' reset on every key and set only by a delete.
     ''' </summary>
     Public Sub _AyudaKeyDown(eKeyCode As Integer, elDtG As DataGridView)
         ' Para la referencia de productos 
 
         mvEditado = False
-        If eKeyCode = 45 Then
+        If eKeyCode = Keys.Insert Then
             'Agregando
             If elDtG.RowCount > 0 Then
                 ' Insert adds a row only when the last row's text is non-blank, so at most one
@@ -79,7 +79,7 @@ Public Class clsEditarDelProd
             elDtG.CurrentCell = elDtG.Item(1, elDtG.RowCount - 1)
             IniciarLaEdicion(elDtG)
 
-        ElseIf eKeyCode = 46 Then
+        ElseIf eKeyCode = Keys.Delete Then
             'Borrando
             If elDtG.RowCount > 0 Then
                 SiBorraRegistro(elDtG)
@@ -92,7 +92,7 @@ Public Class clsEditarDelProd
                 IniciarLaEdicion(elDtG)
             End If
 
-        ElseIf eKeyCode = 27 Then
+        ElseIf eKeyCode = Keys.Escape Then
             'Cancelando
             ' el escape
 

@@ -656,7 +656,7 @@ Public Class frmCrneEnviarProducto
         vTecla = Asc(e.KeyChar)
         ' A typed character opens the editor and is resent, uppercased, so the first keystroke
         ' lands in the cell.
-        If vTecla <> 13 Then
+        If vTecla <> Keys.Return Then
             dtgDelProd.BeginEdit(True)
             Dim stTecla As String = UCase(Chr(vTecla))
             If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"

@@ -344,8 +344,8 @@ Public Class frmDelProducto
                 Beep()
                 dtgReja.EndEdit()
             Else
-                ' 13 is passed as the Enter key to start editing the current cell.
-                objEdic.xKeyDown(13, dtgReja)
+                ' Enter starts editing the current cell.
+                objEdic.xKeyDown(Keys.Enter, dtgReja)
             End If
         End If
     End Sub
@@ -365,9 +365,9 @@ Public Class frmDelProducto
 
     Private Sub dtgReja_KeyDown(sender As Object, e As KeyEventArgs) Handles dtgReja.KeyDown
         Dim doEdicion As Boolean = True
-        ' Key codes 33 to 40 are PageUp, PageDown, End, Home and the arrows. Navigating skips
+        ' PageUp to Down are PageUp, PageDown, End, Home and the arrows. Navigating skips
         ' PosibleEditar, so moving around a read-only grid shows no warning.
-        If e.KeyCode < 33 Or e.KeyCode > 40 Then doEdicion = PosibleEditar()
+        If e.KeyCode < Keys.PageUp Or e.KeyCode > Keys.Down Then doEdicion = PosibleEditar()
 
         If doEdicion Then
             ' Insert is refused when elTipo is 2 or less; rows can only be added for the other

@@ -240,7 +240,7 @@ Public Class frmUbicaciones
     End Sub
 
     Private Sub dtgAlmacenes_DoubleClick(sender As Object, e As EventArgs) Handles dtgAlmacenes.DoubleClick
-        xKeyDown(13, dtgAlmacenes)
+        xKeyDown(Keys.Enter, dtgAlmacenes)
     End Sub
 
     Private Sub dtgAlmacenes_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dtgAlmacenes.EditingControlShowing
@@ -286,7 +286,7 @@ Public Class frmUbicaciones
     End Sub
 
     Private Sub xKeyDown(e As KeyEventArgs, elDtG As DataGridView)
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' SuppressKeyPress stops the grid's own Enter handling from moving to the next row
             ' before editing starts.
             e.SuppressKeyPress = True
@@ -300,9 +300,8 @@ Public Class frmUbicaciones
 
     Private Sub _AyudaKeyDown(eKeyCode As Integer, elDtG As DataGridView)
 
-        ' The codes are Keys.Insert (45), Keys.Delete (46) and Keys.Enter (13), the same keys that
-        ' Agregar, Borrar and Editar send.
-        If eKeyCode = 45 Then
+        ' These are the same keys that Agregar, Borrar and Editar send.
+        If eKeyCode = Keys.Insert Then
             If elDtG.RowCount > 0 Then
                 ' A new row is added only when the last row already has a name, so at most one
                 ' blank row is pending. Either way the cursor moves to the last row and editing
@@ -317,7 +316,7 @@ Public Class frmUbicaciones
             End If
             elDtG.CurrentCell = elDtG.Item(1, elDtG.RowCount - 1)
             IniciarLaEdicion(elDtG)
-        ElseIf eKeyCode = 46 Then
+        ElseIf eKeyCode = Keys.Delete Then
             If elDtG.RowCount > 0 Then
                 SiBorraRegistro(elDtG)
                 If Editado Then
@@ -330,7 +329,7 @@ Public Class frmUbicaciones
             Else
                 Beep()
             End If
-        ElseIf eKeyCode = 13 Then
+        ElseIf eKeyCode = Keys.Enter Then
             If elDtG.RowCount >= 1 Then
                 IniciarLaEdicion(elDtG)
             End If
@@ -355,7 +354,7 @@ Public Class frmUbicaciones
         ' EditMode is EditProgrammatically, so typing does not open the editor by itself. The
         ' first character is sent again, upper-cased, once the editor is open.
         Dim KAsc As Short = Asc(e.KeyChar)
-        If KAsc <> 13 Then
+        If KAsc <> Keys.Return Then
             If elDtG.RowCount > 0 Then
                 IniciarLaEdicion(elDtG)
                 Dim stTecla As String = UCase(Chr(KAsc))
@@ -552,7 +551,7 @@ Public Class frmUbicaciones
     End Sub
 
     Private Sub dtgPosiciones_DoubleClick(sender As Object, e As EventArgs) Handles dtgPosiciones.DoubleClick
-        xKeyDown(13, dtgPosiciones)
+        xKeyDown(Keys.Enter, dtgPosiciones)
     End Sub
 
     Private Sub dtgPosiciones_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dtgPosiciones.EditingControlShowing
