@@ -167,7 +167,7 @@ Public Class ComoDePZ
 				'Aumentar impuestos al costo, antes de validar la fórmula, para que permita aumentar después el margen de utilidad:
 				If LCase(snCampo) = "costo" Or LCase(snCampo) = "costoprom" Then
 					If sbAumentaSoinImp Then
-						AumentaImpuestos(snFactor, CByte(bydFormaIVA), CByte(bydFormaImpAd), dbIVA, dbImpAd, snPIVA, snPImpAd)
+						AumentaImpuestos(snFactor, bydFormaIVA, bydFormaImpAd, dbIVA, dbImpAd, snPIVA, snPImpAd)
 						snFactor = snFactor + dbIVA + dbImpAd
 					End If
 				End If
@@ -278,7 +278,7 @@ Public Class ComoDePZ
 
 		If tablProd("Servicio") <> 0 Then sbExisteAlm = False
 
-		If sbExisteAlm AndAlso CBool(Not CBool(LeeDato("Servicios", "configura"))) Then sbExisteAlm = False
+		If sbExisteAlm AndAlso Not CBool(LeeDato("Servicios", "configura")) Then sbExisteAlm = False
 
 		If sbExisteAlm Then
 

@@ -190,7 +190,7 @@ Module Principal
             If ColorAlternativoCeldas <> -9 Then .AlternatingRowsDefaultCellStyle.BackColor = ColorTranslator.FromWin32(ColorAlternativoCeldas)
             ' Saved column widths are read after binding, because the columns exist only once
             ' DataSource and DataMember are set.
-            CType(New pelmeDex.Controles, pelmeDex.Controles).LeerTamañosDGV(NombreVentana, ElDataGrid, pblDG.cElINI)
+            Call (New pelmeDex.Controles).LeerTamañosDGV(NombreVentana, ElDataGrid, pblDG.cElINI)
         End With
 
         Return blBien
@@ -406,14 +406,10 @@ Module Principal
     ' | Propósito     : Pregunta un si o un no de manera rápida
     '-------------------------------------------------------------*
     Public Function SiOno(ByVal stPregunta As String, ByVal stTitulo As String, Optional ByVal blNoDefault As Boolean = True) As Boolean
-        Dim blEsta As Boolean
-
         ' This depends on blRetNumBoton keeping its default of True, so the result is a number;
         ' button 1 is "&Sí".
-        blEsta = CDbl(jlMsgBox(stPregunta, stTitulo, {"&Sí", "&No"}, System.Windows.Forms.MessageBoxIcon.Question, _
+        Return CDbl(jlMsgBox(stPregunta, stTitulo, {"&Sí", "&No"}, System.Windows.Forms.MessageBoxIcon.Question, _
                 BotonDefault:=CByte(If(blNoDefault, 2, 1)))) = 1
-
-        Return blEsta
     End Function
     '-------------------------------------------------------------*
     '  Procedimiento : SumaWhereAnd() : Suma las condiciones
@@ -434,11 +430,7 @@ Module Principal
     ' | Propósito     : Igual que rutina de visual
     '-------------------------------------------------------------*
     Function vbLeft(ByVal stCadena As String, ByVal shCaracteres As Int16) As String
-        Dim stResu As String
-
-        stResu = Left(stCadena, shCaracteres)
-
-        Return stResu
+        Return Left(stCadena, shCaracteres)
     End Function
 
     '-------------------------------------------------------------*
@@ -446,11 +438,7 @@ Module Principal
     ' | Propósito     : Igual que rutina de visual
     '-------------------------------------------------------------*
     Function vbRight(ByVal stCadena As String, ByVal shCaracteres As Int16) As String
-        Dim stResu As String
-
-        stResu = Right(stCadena, shCaracteres)
-
-        Return stResu
+        Return Right(stCadena, shCaracteres)
     End Function
 
     '-------------------------------------------------------------*

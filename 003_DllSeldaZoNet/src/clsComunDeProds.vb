@@ -461,7 +461,7 @@ Public Class clsComunDeProds
             If shColCaducidad <> 0 AndAlso IsDate(dtgReja(shColCaducidad, i).Value) Then stCaducidad = Format(DateValue(dtgReja(shColCaducidad, i).Value), "yyyy-MM-dd")
             ' An id of 0 means the row has no reference yet. One is recorded from the column 1
             ' text, and its new id is used for this row.
-            If Dato2oTipo = 0 Then Dato2oTipo = Existencias.GrabarReferencia(CByte(elTipo), Texto)
+            If Dato2oTipo = 0 Then Dato2oTipo = Existencias.GrabarReferencia(elTipo, Texto)
 
             Select Case elTipo
                 Case 1 : Color = Dato2oTipo

@@ -310,12 +310,12 @@ Public Class DashBoard
 #Region "MÉTODOS PRIVADOS"
   '/// Evento de click a cada botón en el DashBoard
   Private Sub BotonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-    Dim telefono As Button = CType(sender, Button)
-    Dim arrTag() As String = Split(telefono.Tag, ",")
+    Dim boton As Button = CType(sender, Button)
+    Dim arrTag() As String = Split(boton.Tag, ",")
     ' A parent with children only shows or hides them. Its procedure runs only when it is the last
     ' button or the next button is another parent.
     Dim boEsPadre As Boolean = (arrTag(0) = 1)
-    Dim intIDBoton As String = CStr(arrTag(1))
+    Dim intIDBoton As String = arrTag(1)
     '/// Obtenemos el metodo/procedimiento
     Dim StrProc As String = arrTag(3)
 
@@ -332,7 +332,7 @@ Public Class DashBoard
         If Arr(0) = 0 Then
           ' Visible buttons below are restacked from just under the clicked one. Hidden buttons of
           ' other groups keep their old Top.
-          Dim t As Integer = telefono.Top + telefono.Height + mvSeparacionEntreBot
+          Dim t As Integer = boton.Top + boton.Height + mvSeparacionEntreBot
           blNoExecute = True
           For X = intIDBoton + 1 To mBotones.Length - 1
             Arr = Split(mBotones(X).Tag, ",")
@@ -363,10 +363,10 @@ Public Class DashBoard
       End If
 
       If blNoExecute = False Then
-        EjecutarMetodo(StrProc, telefono.Name)
+        EjecutarMetodo(StrProc, boton.Name)
       End If
     Else
-      EjecutarMetodo(StrProc, telefono.Name)
+      EjecutarMetodo(StrProc, boton.Name)
     End If
   End Sub
 
