@@ -127,22 +127,22 @@ Public Class ComoDePZ
 
 			Dim dbIVA As Double, dbImpAd As Double
 			sbAumentaSoinImp = LeeDato("AumentarImptosCosto", "configura")
-			Dim snFactor As Double
+			Dim snBase As Double
 			Dim shIndDato As Short
-			Dim sibPrecio As Short, snPrecioD As Single, snPrecio As Double, snCampo As String, snOpera As String
+			Dim sibPrecio As Short, snPrecioD As Single, snFactor As Double, snCampo As String, snOpera As String
 			For sibPrecio = 1 To CByte(LeeDato("Precios", "configura"))
 				' Prices 1 to 5 are stored in productos columns. Higher numbers are stored in
 				' productosmasprecios.
 				If sibPrecio <= 5 Then
 					snCampo = Trim(tablProd("forCampo" & sibPrecio))
 					snPrecioD = tablProd("forRedondear" & sibPrecio)
-					snPrecio = tablProd("forFactor" & sibPrecio)
+					snFactor = tablProd("forFactor" & sibPrecio)
 					snOpera = tablProd("forOperador" & sibPrecio)
 				Else
 					dePrecios(rstMasPrcs, stProducto, sibPrecio)
 					snCosteo = rstMasPrcs("Precio")
 					snCampo = rstMasPrcs("forCampo")
-					snPrecio = rstMasPrcs("forFactor")
+					snFactor = rstMasPrcs("forFactor")
 					snOpera = rstMasPrcs("forOperador")
 					snPrecioD = rstMasPrcs("forRedondear")
 				End If
@@ -155,36 +155,36 @@ Public Class ComoDePZ
 				' Cost fields are read straight from productos. Price numbers above 5 take their
 				' base from the extra price row.
 				If LCase(snCampo) = "costo" Or LCase(snCampo) = "costoprom" Then
-					snFactor = tablProd(snCampo)
+					snBase = tablProd(snCampo)
 				ElseIf shIndDato <= 5 Then
-					snFactor = tablProd(snCampo)
+					snBase = tablProd(snCampo)
 				Else
 					Dim rstRef As OdbcDataReader = Nothing
 					dePrecios(rstRef, stProducto, shIndDato)
-					snFactor = rstRef("Precio")
+					snBase = rstRef("Precio")
 				End If
 
 				'Aumentar impuestos al costo, antes de validar la fórmula, para que permita aumentar después el margen de utilidad:
 				If LCase(snCampo) = "costo" Or LCase(snCampo) = "costoprom" Then
 					If sbAumentaSoinImp Then
-						AumentaImpuestos(snFactor, bydFormaIVA, bydFormaImpAd, dbIVA, dbImpAd, snPIVA, snPImpAd)
-						snFactor = snFactor + dbIVA + dbImpAd
+						AumentaImpuestos(snBase, bydFormaIVA, bydFormaImpAd, dbIVA, dbImpAd, snPIVA, snPImpAd)
+						snBase = snBase + dbIVA + dbImpAd
 					End If
 				End If
 
-				snCosteo = snFactor
+				snCosteo = snBase
 
 				' The "-" operator is matched by its first character only. X and / leave the base
 				' unchanged when the factor is 0. An unknown operator also leaves the base as it
 				' is.
 				If snOpera = "+" Then
-					snCosteo += snPrecio
+					snCosteo += snFactor
 				ElseIf Left(snOpera, 1) = "-" Then
-					snCosteo -= snPrecio
+					snCosteo -= snFactor
 				ElseIf snOpera = "X" Then
-					If snPrecio <> 0 Then snCosteo *= snPrecio
+					If snFactor <> 0 Then snCosteo *= snFactor
 				ElseIf snOpera = "/" Then
-					If snPrecio <> 0 Then snCosteo /= snPrecio
+					If snFactor <> 0 Then snCosteo /= snFactor
 				End If
 
 				' This must run before the UPDATE below. The -9 makes GrabarCambioDePrecio read

@@ -176,7 +176,7 @@ Public Class EdicionDataGrid
     ''' </summary>
     Private Sub el_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Dim shCual As Short
-        Dim blB As Boolean = False
+        Dim blFormateado As Boolean = False
         Dim vlV As String
         Dim clCad As New pelmeDex.Cadenas
         Dim lnCol As Short = xFlex.Col()
@@ -190,17 +190,17 @@ Public Class EdicionDataGrid
                 ' With Formato "0.00" a value of 12.5 becomes "12.50" (decimal separator per
                 ' culture).
                 vlV = Format(clCad.jlVal(vlV), axColums(shCual).Formato)
-                blB = True
+                blFormateado = True
             ElseIf axColums(shCual).Plantilla = "F" Then
                 'si es fecha
                 'si es correcta la fecha, entonces darla formato
                 If IsDate(vlV) Then
                     vlV = Format(DateValue(vlV), axColums(shCual).Formato)
-                    blB = True
+                    blFormateado = True
                 End If
             End If
             'si es necearia la modificación
-            If blB Then
+            If blFormateado Then
                 xFlex.Text = vlV
             End If
             If mvCambioAutomatico Then
@@ -300,7 +300,7 @@ Public Class EdicionDataGrid
     End Sub
 
     Private Sub el_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        Dim blRenglonCreado As Boolean
+        Dim blAgregarRenglon As Boolean
         Select Case e.KeyCode
             Case Keys.Enter
                 ' Suppressing Enter keeps the grid from moving down; Enter starts editing instead.
@@ -309,7 +309,7 @@ Public Class EdicionDataGrid
                     Editar(True)
                 End If
             Case Keys.Insert
-                blRenglonCreado = False
+                blAgregarRenglon = False
                 'si se tiene permitido agregar renglones, entonces
                 If mvAgregarRen Then
                     'agregar renglon si es el primer rengon
@@ -319,7 +319,7 @@ Public Class EdicionDataGrid
                         ' A row is added when the grid is empty; otherwise, with ColumnaPrincipal
                         ' set, only when the last row has a value in that column, and without it
                         ' always.
-                        blRenglonCreado = True
+                        blAgregarRenglon = True
                     Else
                         'si se tiene una columna que refleja renglones
                         'entonces si tiene un renglonc on valor y estoy en otra fila, insertar
@@ -327,15 +327,15 @@ Public Class EdicionDataGrid
                             'verificar si esta lleno el renglon de acuerdo a la columna principal
                             'si no esta vacio agregarla instruccion de agegar renglon
                             If xFlex.TextMatrix(xFlex.Rows() - 1, mvColumnaPrincipal) <> Nothing Then
-                                blRenglonCreado = True
+                                blAgregarRenglon = True
                             End If
                         Else
                             'sino, siempre insertar nuevo renglon
-                            blRenglonCreado = True
+                            blAgregarRenglon = True
                         End If
                     End If
                 End If
-                If blRenglonCreado Then
+                If blAgregarRenglon Then
                     'si se tiene activo el bloque que se debe de ejecutar antes de agregar el renglon
                     If mvAntesDeInsertar <> Nothing Then
                         ' Called before the row exists, so row and column refer to the cell that
@@ -552,7 +552,7 @@ Public Class EdicionDataGrid
         Dim shInd As Short 'para el indice del array de columnas
         'para buscar las columnas que se deben deshabilitar
         Dim shIndCol As Short
-        Dim blhab As Boolean
+        Dim blSoloLectura As Boolean
         ' Appends even if Numero is already defined; lookups use the first entry. An omitted
         ' LongitudTexto is 0, which leaves MaxLength unchanged.
         shInd = axColums.Length
@@ -572,15 +572,15 @@ Public Class EdicionDataGrid
         axColums(shInd).ShiftF1 = ShiftF1
         'deshabilita las columas que no se definieron como editables
         For shInd = 0 To xFlex.Cols() - 1
-            blhab = True
+            blSoloLectura = True
             'buscar en el arreglo de columnas editables
             For shIndCol = 0 To axColums.Length - 1
                 If axColums(shIndCol).Numero = shInd Then
-                    blhab = False
+                    blSoloLectura = False
                     Exit For
                 End If
             Next
-            mvDTG.Columns(shInd).ReadOnly = blhab
+            mvDTG.Columns(shInd).ReadOnly = blSoloLectura
         Next
     End Sub
     Public Sub BorrarFila(ByVal inRen As Integer)

@@ -33,7 +33,7 @@ Public Class ExistenciasVariadas
         Dim NbrCampoC As String, NbrCampoU As String
         Dim shCColumnas As Short, I As Integer, shC As Short
         Dim IdP As Integer, IdC As Integer
-        Dim NbrTable As String
+        Dim stConsulta As String
 
         For I = 0 To jlGRIDS.Rows - 1
             shCColumnas = 0
@@ -56,15 +56,15 @@ Public Class ExistenciasVariadas
                 End If
                 n = 0
                 'open recordset
-                NbrTable = laTablaTemp & " WHERE Partida = " & Partida.ToString & " AND " & NbrCampoP &
+                stConsulta = laTablaTemp & " WHERE Partida = " & Partida.ToString & " AND " & NbrCampoP &
                         " = " & IdP.ToString
                 ' A header that reads as 0 leaves the second field out of the filter.
                 If IdC <> 0 And NbrCampoC <> Nothing Then
-                    NbrTable = NbrTable &
+                    stConsulta = stConsulta &
                             " AND " & NbrCampoC & " = " & IdC.ToString
                 End If
-                NbrTable = NbrTable & " LIMIT 1"
-                If AbrirConsulta(dtsTemp, NbrTable, "Cantidad") Then
+                stConsulta = stConsulta & " LIMIT 1"
+                If AbrirConsulta(dtsTemp, stConsulta, "Cantidad") Then
                     n = dtsTemp(0)
                     ' A zero quantity leaves the cell's existing text in place.
                     If n <> 0 Then jlGRIDS.TextMatrix(I, shC) = n
@@ -192,7 +192,7 @@ Public Class ExistenciasVariadas
         Dim IdP As Integer, IdC As Integer
         Dim proceso_ As OdbcDataReader = Nothing
         Dim IdCelda As Integer
-        Dim NbrTable As String
+        Dim stConsulta As String
         Dim SubProcedimiento As New clsComunDeProds
         Dim jlGRIDS As New FlexGrids '#con proyecto
         jlGRIDS.DataGrid = elForm.dtgReja
@@ -213,14 +213,14 @@ Public Class ExistenciasVariadas
         dblValor = jlVal(jlGRIDS.TextMatrix(inRenglon, shColumna))
 
         IdCelda = Nothing
-        NbrTable = elForm.mvClase.TablaTemporal & " WHERE Partida = " & Partida.ToString & " AND " & NbrCampoP &
+        stConsulta = elForm.mvClase.TablaTemporal & " WHERE Partida = " & Partida.ToString & " AND " & NbrCampoP &
                 " = " & IdP.ToString
         If elTipo2 Then
-            NbrTable = NbrTable &
+            stConsulta = stConsulta &
                     " AND " & NbrCampoC & " = " & IdC.ToString
         End If
-        NbrTable = NbrTable & " LIMIT 1"
-        If AbrirConsulta(proceso_, NbrTable, "Id") Then
+        stConsulta = stConsulta & " LIMIT 1"
+        If AbrirConsulta(proceso_, stConsulta, "Id") Then
             IdCelda = proceso_(0)
         End If
 

@@ -159,7 +159,7 @@ Public Class clsComunDeProds
     End Sub
     Private Sub RenglonesDesdeCatalogo(elTipo As Byte, cmbColoresText As String, cmbTallasText As String,
                                        ByRef blMasCols As Boolean, dtgReja As DataGridView, ByRef shColIni As Short)
-        Dim elId As Integer = 0, Texto As Short
+        Dim elId As Integer = 0, shIndice As Short
         Dim cTextoBuscar As String = Nothing
         If elTipo = 1 Then
             cTextoBuscar = cmbColoresText
@@ -192,24 +192,24 @@ Public Class clsComunDeProds
                                                   "Color", "Talla"))
                     .Columns("ColTalla").ReadOnly = True
                     If elTipo = 1 Then
-                        Texto = 2
+                        shIndice = 2
                         .Columns.Add("ColMuestra", Space(1))
                         .Columns("ColMuestra").ReadOnly = True
                     Else
-                        Texto = 1
+                        shIndice = 1
                     End If
                     ' shColIni is the last fixed column: 2 for colours (Id, name, sample) and 1
                     ' for sizes.
-                    shColIni = Texto
+                    shColIni = shIndice
                     Do While dtR.Read
                         .RowCount += 1
-                        Texto = .RowCount - 1
-                        .Item(0, Texto).Value = dtR("Id")
-                        .Item(1, Texto).Value = dtR("Referencia")
+                        shIndice = .RowCount - 1
+                        .Item(0, shIndice).Value = dtR("Id")
+                        .Item(1, shIndice).Value = dtR("Referencia")
                         ' A MuestraColor of -9 leaves the sample cell at its default colour. Other
                         ' values are read as Win32 colour numbers.
                         If elTipo = 1 AndAlso dtR(2) <> -9 Then
-                            .Item(2, Texto).Style.BackColor = ColorTranslator.FromWin32(dtR(2))
+                            .Item(2, shIndice).Style.BackColor = ColorTranslator.FromWin32(dtR(2))
                         End If
                     Loop
                 End With
@@ -222,13 +222,13 @@ Public Class clsComunDeProds
                IIf(elTipo = 4, "IdRefSerie", "IdRefPedimento")))
         objEdic.EditandoQue = elTipo
         Dim blFueCaducidad As Boolean
-        Dim mvTablaCaducidad As String
+        Dim stDatoCaducidad As String
         Select Case elTipo
-            Case 3 : mvTablaCaducidad = "V2EELotesCaduca"
-            Case 4 : mvTablaCaducidad = "V2EESeriesCaduca"
-            Case Else : mvTablaCaducidad = "V2EEPedimentosCaduca"
+            Case 3 : stDatoCaducidad = "V2EELotesCaduca"
+            Case 4 : stDatoCaducidad = "V2EESeriesCaduca"
+            Case Else : stDatoCaducidad = "V2EEPedimentosCaduca"
         End Select
-        blFueCaducidad = deBdD.LeeDato(mvTablaCaducidad, pblDG.cnnBdD, "configura", False)
+        blFueCaducidad = deBdD.LeeDato(stDatoCaducidad, pblDG.cnnBdD, "configura", False)
         With Reja
             .Columns.Clear()
             .Rows.Clear()
@@ -255,18 +255,18 @@ Public Class clsComunDeProds
                  "Exis.Id, Ref.Referencia, Exis.Existencia, Exis.Caducidad, Exis." & prCampo) Then
                 Do While dtR.Read
                     .RowCount += 1
-                    Dim Texto As Short = .RowCount - 1
+                    Dim shRenglon As Short = .RowCount - 1
                     ' Column 0 gets the reference id from the IdRef field, not Exis.Id, because
                     ' lookups and saving key on that reference.
-                    .Item(0, Texto).Value = dtR(prCampo)
-                    .Item(1, Texto).Value = dtR("Referencia")
+                    .Item(0, shRenglon).Value = dtR(prCampo)
+                    .Item(1, shRenglon).Value = dtR("Referencia")
                     If blFueCaducidad Then
                         If IsDate(dtR("Caducidad")) Then
                             ' Expiry is shown as dd/MMM/yyyy text. GrabaLasExistencias parses it
                             ' back with DateValue under the same culture.
-                            .Item(2, Texto).Value = Format(DateValue(dtR("Caducidad")), "dd/MMM/yyyy")
+                            .Item(2, shRenglon).Value = Format(DateValue(dtR("Caducidad")), "dd/MMM/yyyy")
                         Else
-                            .Item(2, Texto).Value = dtR("Caducidad")
+                            .Item(2, shRenglon).Value = dtR("Caducidad")
                         End If
                     End If
                 Loop
@@ -275,15 +275,15 @@ Public Class clsComunDeProds
     End Sub
     Public Function SumaLasExistencias(dtgReja As DataGridView, shColIni As Short, bySalto As Byte) As Double
         Dim sh As Short, i As Integer, stVal As String
-        Dim Texto As Double = 0
+        Dim dbSuma As Double = 0
         For i = 0 To dtgReja.Rows.Count - 1
             ' Example: shColIni 4, bySalto 2 and 9 columns sum columns 4, 6 and 8 of every row.
             For sh = shColIni To dtgReja.Columns.Count - 1 Step bySalto
                 stVal = dtgReja.Item(sh, i).Value
-                Texto += jlVal(stVal)
+                dbSuma += jlVal(stVal)
             Next sh
         Next
-        SumaLasExistencias = Texto
+        SumaLasExistencias = dbSuma
     End Function
     Public Sub AlmacenesUbicaciones(Label4 As Label, cmbAlmacenes As ComboBox, cmbPosiciones As ComboBox,
                                     Label5 As Label, btnFiltrar As Button, ByRef IdProducto As Integer, pbProducto As String,

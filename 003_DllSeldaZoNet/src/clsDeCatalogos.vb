@@ -253,16 +253,16 @@ Public Class clsDeCatalogos
         ApagaPanels()
     End Sub
     Public Sub ConsultaSusReferencias(elDTG As DataGridView)
-        Dim laConsulta As String
+        Dim stCampos As String
         Dim rsConsulta As Odbc.OdbcDataReader = Nothing
         Dim bnColumna As Byte
         Dim inFila As Short
         elDTG.Rows.Clear()
 
-        laConsulta = "Ref.Id, Ref.Referencia"
+        stCampos = "Ref.Id, Ref.Referencia"
         ' The third column is added only for colours. It fills ColMuestra, which only
         ' dtgSusReferenciasColors has, so QueEs = 1 must go with that grid.
-        If QueEs = 1 Then laConsulta &= ", Ref.MuestraColor"
+        If QueEs = 1 Then stCampos &= ", Ref.MuestraColor"
         elForm.btnAgregar2.Visible = True
         elForm.btnBorrar2.Visible = False
         elForm.btnModificar2.Visible = False
@@ -270,7 +270,7 @@ Public Class clsDeCatalogos
                 " JOIN v2ee_referencias AS Ref" & _
                 " ON CyT.IdReferencia = Ref.Id" & _
                 " WHERE CyT.IdLista = " & inIdLista.ToString & _
-                " ORDER BY Ref.Referencia", laConsulta) = True Then
+                " ORDER BY Ref.Referencia", stCampos) = True Then
             elForm.btnBorrar2.Visible = True
             elForm.btnModificar2.Visible = True
             With elDTG
@@ -335,7 +335,7 @@ Public Class clsDeCatalogos
         If Not SiOno("¿Generar la secuencia de tallas?", "Atención", True) Then Exit Sub
 
         Dim i As Double
-        Dim bndores As Byte
+        Dim byIntento As Byte
         Dim inIdTalla As Integer = 0
         Dim rsConsulta As Odbc.OdbcDataReader = Nothing
 
@@ -343,7 +343,7 @@ Public Class clsDeCatalogos
         ' i.ToString, which follows the current culture, so 1.5 may be written as "1,5".
         For i = inInicial To inFinal Step inIncremento
             'Resolver id de la talla
-            For bndores = 1 To 2
+            For byIntento = 1 To 2
                 ' The inner loop runs at most twice. The first pass looks the size up by its text
                 ' and Tipo. If it is not found, the size is inserted, and the second pass reads
                 ' back its Id.

@@ -48,7 +48,7 @@ Public Class frmAyudaBuscar
         Dim x As Byte
         Dim vlTxtDiv() As String
         Dim vlLargo As Byte
-        Dim i As OdbcDataReader
+        Dim drLinea As OdbcDataReader
 
         vlTexto = Trim(txtBuscar.Text)
         vlWhere = Nothing
@@ -92,12 +92,12 @@ Public Class frmAyudaBuscar
             If Trim(cmbDatos.Text) <> Nothing Then
                 ' Products store the line's Id, so the typed line name is looked up first; a name
                 ' with no match adds no line filter.
-                If AbrirConsulta(i,
+                If AbrirConsulta(drLinea,
                                  "lineas WHERE Linea = '" & LiteralSQL(cmbDatos.Text) & "' LIMIT 1",
                                  "Id") = True Then
-                    SumaWhereAnd(vlWhere, "P.Linea = " & i(0).ToString)
+                    SumaWhereAnd(vlWhere, "P.Linea = " & drLinea(0).ToString)
                 End If
-                If i IsNot Nothing Then i.Close()
+                If drLinea IsNot Nothing Then drLinea.Close()
             End If
             vlWhere = "productos AS P LEFT JOIN lineas AS L ON P.Linea = L.Id" & vlWhere
             vlWhere = vlWhere & " ORDER BY P.Descrip"
