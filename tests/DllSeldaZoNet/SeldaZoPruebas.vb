@@ -91,6 +91,15 @@ Public Class SeldaZoPruebas
         Assert.Equal(folio + 1, pz.UltimoFolio("PRUEBAS" & Unico))
     End Sub
 
+    ' A price formula may take its base from an extra price (number 6 and up).
+    <Fact> Public Sub PrecioDesdeUnPrecioExtra()
+        Dim clave = "PF" & Unico
+        Valor("INSERT INTO productos (Clave, Costo, forCampo1, forFactor1, forOperador1) VALUES ('" & clave & "', 10, '7', 2, 'X')")
+        Valor("INSERT INTO productosmasprecios (Producto, NumeroDePrecio, Precio) VALUES ('" & clave & "', 7, 50)")
+        Call New DllSeldaZoNet.ComoDePZ().ActualizaPreciosXform(clave)
+        Assert.Equal(100.0, CDbl(Valor("SELECT Precio1 FROM productos WHERE Clave = '" & clave & "'")))
+    End Sub
+
     <Fact> Public Sub ImpuestosEnCascada()
         Dim iva As Double, adicional As Double
         Assert.Equal(125.28, New DllSeldaZoNet.ComoDePZ().AumentaImpuestos(100, 1, 0, iva, adicional, 16, 8), 6)
