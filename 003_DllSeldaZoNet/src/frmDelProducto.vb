@@ -195,8 +195,8 @@ Public Class frmDelProducto
         If Not PosibleEditar() Then Exit Sub
 
         Dim byCuantos As Byte
-        Dim elTip As Integer = 0
-        Dim elTip2 As Integer = 0
+        Dim inIdAnexo As Integer = 0
+        Dim inIdLista As Integer = 0
 
         byCuantos = 0
 
@@ -212,12 +212,12 @@ Public Class frmDelProducto
         objDeProd.GrabaLasExistencias(cmbAlmacenes, cmbPosiciones, dtgReja, shColCaducidad, elTipo, shColIni, el2oTipo, IdProducto, pbTablaExistencias)
 
         ' byCuantos is reused as an attempt counter. Up to two lookups are made, with an insert
-        ' after each miss. If both lookups miss, elTip stays 0 and the update below targets Id =
+        ' after each miss. If both lookups miss, inIdAnexo stays 0 and the update below targets Id =
         ' 0.
         byCuantos = 1
         Do
             If AbrirConsulta(dtR, "anexoproductos WHERE Producto = '" & EscapaTexto(pbProducto) & "' LIMIT 1", "*") Then
-                elTip = dtR("Id")
+                inIdAnexo = dtR("Id")
                 Exit Do
             Else
                 deBdD.AddNewEdit()
@@ -232,27 +232,27 @@ Public Class frmDelProducto
         ' Colours and sizes are stored as the Id of their row in v2ee_colorytalla_lista (Tipo 1
         ' colours, Tipo 2 sizes). The value is 0 when unchecked or when the key is not found.
         ' Lots, series and customs entries are stored as 1/0 flags.
-        elTip2 = 0
+        inIdLista = 0
         If chkColores.Checked Then
             If AbrirConsulta(dtR, "v2ee_colorytalla_lista WHERE Tipo = 1 AND Clave = '" & EscapaTexto(cmbColores.Text) & "' LIMIT 1", "Id") Then
-                elTip2 = dtR("Id")
+                inIdLista = dtR("Id")
             End If
         End If
-        deBdD.AgregaCampo("v2eeColores", elTip2, Nothing)
+        deBdD.AgregaCampo("v2eeColores", inIdLista, Nothing)
 
-        elTip2 = 0
+        inIdLista = 0
         If chkTallas.Checked Then
             If AbrirConsulta(dtR, "v2ee_colorytalla_lista WHERE Tipo = 2 AND Clave = '" & EscapaTexto(cmbTallas.Text) & "' LIMIT 1", "Id") Then
-                elTip2 = dtR("Id")
+                inIdLista = dtR("Id")
             End If
         End If
-        deBdD.AgregaCampo("v2eeTallas", elTip2, Nothing)
+        deBdD.AgregaCampo("v2eeTallas", inIdLista, Nothing)
 
         deBdD.AgregaCampo("v2eeLotes", IIf(chkLotes.Checked, 1, 0), Nothing)
         deBdD.AgregaCampo("v2eeSeries", IIf(chkSeries.Checked, 1, 0), Nothing)
         deBdD.AgregaCampo("v2eePedimentos", IIf(chkPedimentos.Checked, 1, 0), Nothing)
 
-        deBdD.ActualizarRegistro(pblDG.cnnBdD, "anexoproductos", "Id = " & elTip.ToString)
+        deBdD.ActualizarRegistro(pblDG.cnnBdD, "anexoproductos", "Id = " & inIdAnexo.ToString)
 
         ' Totals are recalculated from the saved data so the difference label reflects what was
         ' written.
