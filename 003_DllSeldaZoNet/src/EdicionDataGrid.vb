@@ -397,14 +397,8 @@ Public Class EdicionDataGrid
                     If Editar(True) Then
                         'No manda a odigitar el caracter, pues comenzar a editar el control aun no
                         'muestra el textbox, por lo que el siguiente codigo es necesario
-                        If InStr("+^%~(){}[]", stCaracter) > 0 Then
-                            ' The key that started the edit is replayed because the text box is
-                            ' not shown yet. Characters with meaning to SendKeys are wrapped in
-                            ' braces, e.g. "+" is sent as "{+}". ComparaPlantilla has already
-                            ' applied the case template.
-                            stCaracter = "{" & stCaracter & "}"
-                        End If
-                        SendKeys.Send(stCaracter)
+                        ' ComparaPlantilla has already applied the case template.
+                        SendKeys.Send(TeclaParaSendKeys(stCaracter))
                     End If
                 Else
                     Beep()

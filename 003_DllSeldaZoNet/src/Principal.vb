@@ -442,6 +442,16 @@ Module Principal
     End Function
 
     '-------------------------------------------------------------*
+    ' | Procedimiento : TeclaParaSendKeys()
+    ' | Propósito     : Una tecla escrita, lista para SendKeys.Send
+    '-------------------------------------------------------------*
+    Function TeclaParaSendKeys(ByVal stTecla As String) As String
+        ' Characters with meaning to SendKeys are wrapped in braces, e.g. "+" is sent as "{+}".
+        If InStr("+^%~(){}[]", stTecla) > 0 Then Return "{" & stTecla & "}"
+        Return stTecla
+    End Function
+
+    '-------------------------------------------------------------*
     ' | Procedimiento : BoolToTexto
     ' | Propósito     : Convierte valores Boolean a Texto (Sí/No)
     '-------------------------------------------------------------*

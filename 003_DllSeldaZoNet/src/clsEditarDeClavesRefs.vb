@@ -390,9 +390,7 @@ Public Class clsEditarDeClavesRefs
         If ikey <> Keys.Return Then
             If elDtG.RowCount > 0 Then
                 IniciarLaEdicion(elDtG)
-                Dim stTecla As String = UCase(Chr(ikey))
-                If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
-                SendKeys.Send(stTecla)
+                SendKeys.Send(TeclaParaSendKeys(UCase(Chr(ikey))))
             End If
         End If
     End Sub

@@ -312,9 +312,7 @@ Public Class clsEditarDelProd
         If Tecla <> Keys.Enter Then
             If elDtG.RowCount > 0 Then
                 Me.IniciarLaEdicion(elDtG)
-                Dim lsTecla As String = UCase(Chr(Tecla))
-                If InStr("+^%~(){}[]", lsTecla) > 0 Then lsTecla = "{" & lsTecla & "}"
-                SendKeys.Send(lsTecla)
+                SendKeys.Send(TeclaParaSendKeys(UCase(Chr(Tecla))))
             End If
         End If
     End Sub

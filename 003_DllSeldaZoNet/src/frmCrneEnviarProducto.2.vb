@@ -625,9 +625,7 @@ Public Class frmCrneEnviarProducto
         ' lands in the editor.
         If Tecla <> 13 Then
             dtgDelProd.BeginEdit(True)
-            Dim stTecla As String = UCase(Chr(Tecla))
-            If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
-            SendKeys.Send(stTecla)
+            SendKeys.Send(TeclaParaSendKeys(UCase(Chr(Tecla))))
         End If
     End Sub
 End Class

@@ -658,9 +658,7 @@ Public Class frmCrneEnviarProducto
         ' lands in the cell.
         If vTecla <> Keys.Return Then
             dtgDelProd.BeginEdit(True)
-            Dim stTecla As String = UCase(Chr(vTecla))
-            If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
-            SendKeys.Send(stTecla)
+            SendKeys.Send(TeclaParaSendKeys(UCase(Chr(vTecla))))
         End If
     End Sub
     ''' <summary>

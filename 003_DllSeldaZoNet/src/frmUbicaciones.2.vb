@@ -341,9 +341,7 @@ Public Class frmUbicaciones
             Case Else
                 If elDtG.RowCount > 0 Then
                     IniciarLaEdicion(elDtG)
-                    Dim stTecla As String = UCase(Chr(iAsc))
-                    If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
-                    SendKeys.Send(stTecla)
+                    SendKeys.Send(TeclaParaSendKeys(UCase(Chr(iAsc))))
                 End If
         End Select
     End Sub

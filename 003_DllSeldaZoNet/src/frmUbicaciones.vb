@@ -357,9 +357,7 @@ Public Class frmUbicaciones
         If KAsc <> Keys.Return Then
             If elDtG.RowCount > 0 Then
                 IniciarLaEdicion(elDtG)
-                Dim stTecla As String = UCase(Chr(KAsc))
-                If InStr("+^%~(){}[]", stTecla) > 0 Then stTecla = "{" & stTecla & "}"
-                SendKeys.Send(stTecla)
+                SendKeys.Send(TeclaParaSendKeys(UCase(Chr(KAsc))))
 
             End If
         End If
