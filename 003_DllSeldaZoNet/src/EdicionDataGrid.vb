@@ -94,10 +94,11 @@ Public Class EdicionDataGrid
     ''' </summary>
     Private Function ComparaPlantilla(ByRef stCaracter As String) As Boolean
         ComparaPlantilla = True
-        ' The edited text before the new key is added. The "-" and "." checks only look for
-        ' presence anywhere in it, not position.
-        Dim stTexto As String = mvDTG.CurrentCell.GetEditedFormattedValue(xFlex.Row(), DataGridViewDataErrorContexts.Display)
-        ' The selected text is replaced by the key, so it does not count.
+        ' The edited text before the new key is added, less what the key replaces: outside edit
+        ' mode (el_KeyPress) the key starts a new edit of the whole value, and in the editor it
+        ' replaces the selection. The "-" and "." checks only look for presence anywhere in it,
+        ' not position.
+        Dim stTexto As String = ""
         If mvDTG.IsCurrentCellInEditMode Then stTexto = dText.Text.Remove(dText.SelectionStart, dText.SelectionLength)
         Dim shInd As Short
         'buscar plantilla de la columna

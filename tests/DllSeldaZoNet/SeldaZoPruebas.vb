@@ -124,6 +124,21 @@ Public Class SeldaZoPruebas
         Return CType(frm.Controls.Find(Nombre, True)(0), T)
     End Function
 
+    ' A "-" typed on a numeric cell that holds "-5" starts a new value instead of being refused.
+    <Fact> Public Sub PlantillaNumericaEmpiezaUnValorNuevo()
+        Using frm As New Form, reja As New DataGridView With {.EditMode = DataGridViewEditMode.EditProgrammatically}
+            frm.Controls.Add(reja)
+            reja.Columns.Add("Cantidad", "Cantidad")
+            reja.Rows.Add("-5")
+            frm.Show()
+            Dim edicion As New DllSeldaZoNet.EdicionDataGrid With {.DataGrid = reja}
+            edicion.AgregaColumna(0, 0, "9")
+            reja.CurrentCell = reja(0, 0)
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(reja, {New KeyPressEventArgs("-"c)})
+            Assert.True(reja.IsCurrentCellInEditMode)
+        End Using
+    End Sub
+
     ' The series catalogue lists the stock rows linked through IdRefSerie.
     <Fact> Public Sub CatalogoDeSeries()
         Dll.GrabarExistenciaDeLista(4, "S-" & Unico, 3, 1, 1, 1, "")
