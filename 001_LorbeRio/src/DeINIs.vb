@@ -66,13 +66,11 @@ Public Class DeINIs
     ''' </summary>
     Public Function LeerInicialesDelIni(stSeccion As String, stDato As String, ByVal stDefault As String, stArchivoIni As String) As String
         Dim stRes As String
-        Do
-            stRes = LeeIni(stSeccion, stDato, stArchivoIni)
-            If stRes <> Space(0) Then Exit Do
+        stRes = LeeIni(stSeccion, stDato, stArchivoIni)
+        If stRes = Space(0) Then
             EscribeIni(stSeccion, stDato, stDefault, stArchivoIni)
             stRes = LeeIni(stSeccion, stDato, stArchivoIni)
-            Exit Do
-        Loop
+        End If
         LeerInicialesDelIni = stRes
 
     End Function
