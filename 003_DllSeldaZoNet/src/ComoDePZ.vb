@@ -245,18 +245,14 @@ Public Class ComoDePZ
 			' Numbers already used as a key in stTabla are skipped. A query that throws passes
 			' its exception to the caller.
 			Do
-				Try
-					If deBdD.LastRec(pblDG.cnnBdD, stTabla & " WHERE " & stCampoLlave & " = " & inFolioPropuesto.ToString) > 0 Then
-						inFolioPropuesto += 1
-					Else
-						' The folio actually used is stored as the last one, so the next
-						' UltimoFolio + 1 follows it.
-						deBdD.GrabaDato(stDatoTablaFolios, inFolioPropuesto, pblDG.cnnBdD, "sistema")
-						Exit Do
-					End If
-				Catch ex As Exception
-					Throw
-				End Try
+				If deBdD.LastRec(pblDG.cnnBdD, stTabla & " WHERE " & stCampoLlave & " = " & inFolioPropuesto.ToString) > 0 Then
+					inFolioPropuesto += 1
+				Else
+					' The folio actually used is stored as the last one, so the next
+					' UltimoFolio + 1 follows it.
+					deBdD.GrabaDato(stDatoTablaFolios, inFolioPropuesto, pblDG.cnnBdD, "sistema")
+					Exit Do
+				End If
 			Loop
 		End If
 
