@@ -79,21 +79,21 @@ Public Class GestoPago
         Else
             stSeparador = "&"
         End If
-        prURI = prURI + stSeparador + stEtiqueta + "=" + stValor
+        prURI = prURI + stSeparador + stEtiqueta + "=" + WebUtility.UrlEncode(stValor)
     End Sub
     '==========================================================
     Private Sub ComunAbonarConfirmar()
         ParametrosIniciales()
-        If mvTelefono.Trim <> Microsoft.VisualBasic.Space(0) Then
+        If Trim(mvTelefono) <> Microsoft.VisualBasic.Space(0) Then
             AgregarParametro("telefono", mvTelefono)
         End If
 
         AgregarParametro("idServicio", mvIdServicio)
         AgregarParametro("idProducto", mvIdProducto)
-        If mvReferencia.Trim <> Microsoft.VisualBasic.Space(0) Then
+        If Trim(mvReferencia) <> Microsoft.VisualBasic.Space(0) Then
             AgregarParametro("referencia", mvReferencia)
         End If
-        If mvMontoPago.Trim <> Microsoft.VisualBasic.Space(0) Then
+        If Trim(mvMontoPago) <> Microsoft.VisualBasic.Space(0) Then
             AgregarParametro("montoPago", mvMontoPago)
         End If
     End Sub
@@ -197,6 +197,7 @@ Public Class GestoPago
                 ' Response fields are cleared only after a successful request, so any element
                 ' missing from this response reads as empty afterward.
                 mvProductos = 0
+                mvListaProds = Microsoft.VisualBasic.Space(0)
                 mvNumAutorizacion = Microsoft.VisualBasic.Space(0)
                 mvCodigo = Microsoft.VisualBasic.Space(0)
                 mvTexto = Microsoft.VisualBasic.Space(0)
@@ -397,8 +398,8 @@ Public Class GestoPago
     Public Function IdentifyMe() As Boolean
         IniciaCliente("identifyMe")
         ParametrosIniciales()
-        LeerRespuesta()
-        ' True only when the response code is exactly "10".
+        ' True only when the request succeeds and its response code is exactly "10".
+        If Not LeerRespuesta() Then Return False
         Return mvCodigo = "10"
     End Function
 #End Region

@@ -317,6 +317,7 @@ Public Class SoluWeb
         If Autenticacion() = True Then
             Try
 
+                rwsLoginCuenta.Url = mvURL & "Account/wsAccount.asmx"
                 Objeto = rwsLoginCuenta.GetUserInfo(mvToken)
                 mvIdUsuario = Objeto.IdUsuario.ToString
                 mvIdCliente = Objeto.IdCliente.ToString
@@ -345,6 +346,7 @@ Public Class SoluWeb
             Dim rwsLoginCuenta As New wsAccountLS.wsAccount1
             Try
 
+                rwsLoginCuenta.Url = mvURL & "Account/wsAccount.asmx"
                 objSaldoCliente = rwsLoginCuenta.GetSaldoClientById(mvToken, Nothing)
 
                 mvSaldoTimbres = objSaldoCliente.SaldoTimbres

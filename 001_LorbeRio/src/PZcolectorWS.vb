@@ -338,16 +338,11 @@ Public Class PZcolectorWS
                 numProd = Arreglo(0)
                 IdProd = Arreglo(1)
                 CadenaJSON = CadenaJSON & "{""id"":" & numProd & ",""identificador"":""" & IdProd & """,""eliminar"":" & Eliminar & "}"
-                If numProd = "80769" Then
-                    MsgBox("{""id"":" & numProd & ",""identificador"":""" & IdProd & """,""eliminar"":" & Eliminar & "}")
-                    MsgBox(CadenaJSON)
-                End If
                 If Pos < .Count Then CadenaJSON = CadenaJSON & ","
             Next
         End With
         Dim mens As String
         mens = FinalizaCadenosa(IdDispositivo, CadenaJSON)
-        MsgBox(mens)
         BorrarProductos = mens
     End Function
 

@@ -692,7 +692,7 @@ Public Class frmCrneEnviarProducto
                     ' 2 × 3.10 + 0.5 × 4.00 = 8.20.
                     dbCosto += (dbCantP * dtProductos(0))
                     cProducto = dtProductos(1)
-                    If AbrirConsulta(dtAcomp, "crne_procesos_prods WHERE IdProceso = " & inProceso.ToString & " AND IdComponente = " & dtProductos(0).ToString & " LIMIT 1", "Cantidad") Then
+                    If AbrirConsulta(dtAcomp, "crne_procesos_prods WHERE IdProceso = " & inProceso.ToString & " AND IdComponente = " & dtDetalle(0).ToString & " LIMIT 1", "Cantidad") Then
                         dbCantA = dtAcomp(0)
                         objPZ.GrabaHistAlmacen(pblDG.Usuario, cProducto, 0, dbCantA, "SALIDA DE COMPONENTE PARA PROCESO " & cProceso, -9)
                     End If

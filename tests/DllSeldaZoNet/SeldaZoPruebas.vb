@@ -176,6 +176,8 @@ Public Class SeldaZoPruebas
         Valor("INSERT INTO productos (Clave, Existencia) VALUES ('" & enviado & "', 55), ('" & resultante & "', 10)")
         Valor("INSERT INTO crne_procesos (Proceso) VALUES ('F" & Unico & "')")
         Valor("INSERT INTO crne_procesosxproducto (IdProducto, IdProceso, IdProductoResultante) SELECT P.Id, C.Id, R.Id FROM productos P, productos R, crne_procesos C WHERE P.Clave = '" & enviado & "' AND R.Clave = '" & resultante & "' AND C.Proceso = 'F" & Unico & "'")
+        ' The sent product is also the process's one component, one per unit.
+        Valor("INSERT INTO crne_procesos_det (IdProceso, IdComponente, Cantidad) SELECT C.Id, P.Id, 1 FROM productos P, crne_procesos C WHERE P.Clave = '" & enviado & "' AND C.Proceso = 'F" & Unico & "'")
         Dim existencia = Function(clave As String) CDbl(Valor("SELECT Existencia FROM productos WHERE Clave = '" & clave & "'"))
         Dim pulsa = Sub(reja As DataGridView, columna As String) GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(reja, {New DataGridViewCellEventArgs(reja.Columns(columna).Index, 0)})
         ' Answers "Sí" to the confirmation that Grabar asks for.
@@ -196,7 +198,7 @@ Public Class SeldaZoPruebas
             pulsa(procesos, "colBoton")
             Control(Of TextBox)(frm, "txtCantidad").Text = "3"
             Control(Of Button)(frm, "btnEnviar").PerformClick()
-            Assert.Equal(52.0, existencia(enviado))
+            Assert.Equal(49.0, existencia(enviado))
             pulsa(procesos, "colBoton2")
             Dim delProd = Control(Of DataGridView)(frm, "dtgDelProd")
             delProd.CurrentCell = delProd.Item(2, 0)
@@ -208,6 +210,8 @@ Public Class SeldaZoPruebas
             reloj.Stop()
         End Using
         Assert.Equal(12.0, existencia(resultante))
-        Assert.Equal(52.0, existencia(enviado))
+        ' Finishing charges the component's exit once more: 55 - 3 sent - 3 at send - 3 now.
+        Assert.Equal(46.0, existencia(enviado))
+        Assert.Equal(1, CInt(Valor("SELECT COUNT(*) FROM historicoalmacen WHERE Producto = '" & enviado & "' AND Motivo = 'SALIDA DE COMPONENTE PARA PROCESO F" & Unico & "'")))
     End Sub
 End Class
