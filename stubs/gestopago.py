@@ -4,14 +4,14 @@
 #        ?codigoDispositivo=&password=&idDistribuidor=[&telefono=&idServicio=&idProducto=&referencia=&montoPago=]
 #        answers <respuesta> with codigo/texto and the fields of the call, computed from the state below.
 #   GET  assets/images/{logos,references}/<idServicio>.jpg  -> an image drawn for that service (PNG data).
-# State in memory: one distributor (100) with one device (DISP-01 / clave01) and a balance of 5000.00;
+# State in memory: one distributor (100) with two devices (DISP-01 / clave01, DISP-02 / cl&ve+02) and a balance of 5000.00;
 # each sale takes amount + commission from the balance. Codes: 10 identified, 00 approved,
 # 11 bad credentials, 20 unknown product, 21 product/service mismatch, 22 bad phone, 23 bad reference,
 # 24 bad amount, 30 balance too low, 40 transaction not found, 90 unknown command.
 import datetime, http.server, random, struct, sys, threading, urllib.parse, zlib
 from xml.sax.saxutils import escape, quoteattr
 
-DISTRIBUIDORES = {'100': {'dispositivos': {'DISP-01': 'clave01'}, 'saldo': 5000.0,
+DISTRIBUIDORES = {'100': {'dispositivos': {'DISP-01': 'clave01', 'DISP-02': 'cl&ve+02'}, 'saldo': 5000.0,
                           'nombre': 'Abarrotes La Esperanza', 'direccion': 'Av. Juarez 120, Centro',
                           'mensajes': ['Bienvenido al servicio de recargas']}}
 SERVICIOS = {'1': 'Telcel', '2': 'Movistar', '10': 'CFE', '11': 'Telmex'}

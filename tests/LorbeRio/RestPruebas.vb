@@ -25,17 +25,23 @@ Public Class RestPruebas
         Dim g = Gesto()
         Assert.True(g.IdentifyMe())
         Assert.True(g.GetSaldo() > 0)
+        ' A second listing holds its own rows alone.
+        g.GetListaProducto()
         Dim filas = g.GetListaProducto().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal(CInt(g.Productos), filas.Length)
         Assert.Equal({"004", "Telcel", "Recarga Electronica", "10.00"}, filas(0).Split(vbTab).Take(4).ToArray())
         Assert.True(g.LeerMensajes())
         Assert.Equal("00", g.Codigo)
+        ' A password with "&" and "+" reaches the server as typed.
+        g = Gesto("cl&ve+02") : g.CodigoDispositivo = "DISP-02"
+        Assert.True(g.IdentifyMe())
     End Sub
 
     <Fact> Public Sub GestoPagoAbonaYConfirma()
         Dim g = Gesto()
         Dim antes = g.GetSaldo()
-        g.Telefono = "5512345678" : g.IdServicio = "1" : g.IdProducto = "005" : g.Referencia = "" : g.MontoPago = ""
+        ' Reference and amount are left unset, as the product asks for neither.
+        g.Telefono = "5512345678" : g.IdServicio = "1" : g.IdProducto = "005"
         Assert.True(g.Abonar())
         Assert.Equal("00", g.Codigo)
         Assert.Equal(antes - 20, Val(g.Saldo), 2)
@@ -50,6 +56,11 @@ Public Class RestPruebas
         Assert.False(g.IdentifyMe())
         Assert.Equal("11", g.Codigo)
         g = Gesto()
+        ' An identified device whose server is gone is not identified.
+        Assert.True(g.IdentifyMe())
+        g.Servidor = "127.0.0.1:1"
+        Assert.False(g.IdentifyMe())
+        g.Servidor = "127.0.0.1:8810"
         g.Telefono = "123" : g.IdServicio = "1" : g.IdProducto = "004" : g.Referencia = "" : g.MontoPago = ""
         Assert.True(g.Abonar())
         Assert.Equal("22", g.Codigo)
@@ -97,6 +108,11 @@ Public Class RestPruebas
         baja.Add(Join({nuevo(0), Unico}, ChrW(160)))
         Assert.Contains("""eliminados"":1", p.BorrarProductosBodyAsync("colector-01", baja).Result)
         Assert.DoesNotContain(p.ObtenerProductos("colector-01").Cast(Of String()), Function(v) v(1) = Unico)
+        ' The query-string form deletes as well, with no box for the user to close.
+        p.AgregarProductos("colector-01", alta)
+        Dim otra As New Collection()
+        otra.Add(Join({p.ObtenerProductos("colector-01").Cast(Of String()).Single(Function(v) v(1) = Unico)(0), Unico}, ChrW(160)))
+        Assert.Contains("""eliminados"":1", p.BorrarProductos("colector-01", otra))
     End Sub
 
     <Fact> Public Sub PZcolectorInventariosYPickings()

@@ -16,7 +16,8 @@ Public Class SoapPruebas
         ajustes("LorbeRio_mx_symelin_ext_pyxter") = "http://127.0.0.1:8860/ext"
         ajustes("LorbeRio_mx_symelin_ext1_pyxter") = "http://127.0.0.1:8860/avz"
         ajustes("LorbeRio_com_calratra_skathi_pyxter") = "http://127.0.0.1:8860/skathi"
-        ajustes("LorbeRio_mx_com_smartweb_cfdi_wsAccount1") = "http://127.0.0.1:8801/Account/wsAccount.asmx"
+        ' The account proxy's own address is not the one SoluWeb.URL chooses, which it must follow.
+        ajustes("LorbeRio_mx_com_smartweb_cfdi_wsAccount1") = "http://127.0.0.1:1/Account/wsAccount.asmx"
         ajustes("LorbeRio_mx_com_smartweb_cfdi_wsAutenticacion") = "http://127.0.0.1:8801/Autenticacion/wsAutenticacion.asmx"
         ajustes("UrlReportesPZ") = "http://127.0.0.1:8803/reportes"
     End Sub
